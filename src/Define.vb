@@ -40,6 +40,62 @@ Module Define
     Public JZDataBuf() As UShort    'buf数据
     Public WriteModaddr As Byte = 0
 
+    Public Frm_MDI As FrmMain                       '主窗口
+    Public fr As Form                               '当前页面
+    Public WorkNum As Integer                       '工作步骤
+    Public isLoadPicture As Boolean                 '已加载开机图片
+    Public ProBarCurrentValue As Integer            '进度条当前值
+    Public EventLogData(399) As UShort              '历史记录 50条x8字
+
+    Public Enum Enum_ContrName
+        HAT9420LT = 9420
+    End Enum
+
+    ''' <summary>
+    ''' Section names of the .hgm file, in the order of the PY_* offsets.
+    ''' </summary>
+    Public Enum BigConfig
+        Config_ACVolt
+        Config_ATS
+        Config_Gens
+        Config_Timer
+        Config_Load
+        Config_Input
+        Config_Output
+        Config_Module
+        Config_Net
+    End Enum
+
+    ''' <summary>
+    ''' Requests that the communication cycle carries out on its next turn.
+    ''' </summary>
+    Public Structure ComCmd
+        Dim Reserve As Integer
+        Public Shared RConfig As Boolean
+        Public Shared WConfig As Boolean
+        Public Shared ReadUcode As Boolean
+        Public Shared ReadEventLog As Boolean
+        Public Shared WritePicture As Boolean
+        Public Shared WriteLangString As Boolean
+        Public Shared ReadAdjust As Boolean
+        '遥控/单字写入: {功能码, 地址, 值}
+        Public Shared RemoteCmd As New Queue(Of UShort())
+    End Structure
+
+    ''' <summary>
+    ''' Startup picture: 8 bands of 132 columns, one byte per column of 8 pixels.
+    ''' </summary>
+    Public Class PicDefine
+        Public Shared ListPicDataStr As New List(Of UInteger)
+        Public Shared PicData(7, 131) As Byte
+        Public Shared userPagePic As Image
+    End Class
+
+    Public Delegate Sub De_MsgboxShow(ByVal str As String)
+    Public Delegate Sub De_Set_fr_From()
+    Public Delegate Sub De_ProgressBarShow(ByVal value As Integer)
+    Public Delegate Sub De_ChangeTreeview()
+
 #End Region
 
     Structure _Config_string

@@ -4,7 +4,7 @@ Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
     '点击节点时的动作
-    Private Sub TreeView1_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub TreeView1_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         ' Only the HAT9420LT configuration uses the pages listed here; any other model handles the
         ' node through CurrentContr.
         If ContrConfigName = "HAT9420LT" Then
@@ -116,12 +116,12 @@ bbb:
         End If
     End Sub
 
-    Private Sub ModAddrToolStripComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ModAddrToolStripComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ModAddrToolStripComboBox.SelectedIndexChanged
         ' No range check here; the TextChanged handler does the clamping.
         ModAddr = Val(ModAddrToolStripComboBox.Text)
     End Sub
 
-    Private Sub ModAddrToolStripComboBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ModAddrToolStripComboBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ModAddrToolStripComboBox.TextChanged
         ' Keeps ModAddr in 1..254. Anything outside that range becomes 1, including empty or
         ' non-numeric text, for which Val gives 0. Example: typing 300 sets ModAddr to 1.
         ModAddr = IIf(Val(ModAddrToolStripComboBox.Text) > 254 Or Val(ModAddrToolStripComboBox.Text) < 1, 1, Val(ModAddrToolStripComboBox.Text))
@@ -168,13 +168,13 @@ bbb:
         OpenCom()
     End Sub
 
-    Private Sub RefreshToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RefreshToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RefreshToolStripButton.Click
         ' Clears the old error before the port list is rebuilt and the link reopened.
         Com_Err = False
         ComCheck()
     End Sub
 
-    Private Sub PortToolStripComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PortToolStripComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PortToolStripComboBox.SelectedIndexChanged
         Dim checkedItem As ToolStripMenuItem
         Dim ele As ToolStripMenuItem
         For Each ele In PortToolStripMenuItem.DropDownItems
@@ -223,7 +223,7 @@ bbb:
         OpenCom()
     End Sub
 
-    Private Sub PortToolStripMenuItem_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+    Private Sub PortToolStripMenuItem_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles PortToolStripMenuItem.DropDownItemClicked
         Dim ele As ToolStripMenuItem
         For Each ele In PortToolStripMenuItem.DropDownItems
             ele.Checked = False
@@ -234,7 +234,7 @@ bbb:
         PortToolStripComboBox.SelectedItem = e.ClickedItem.Text
     End Sub
     '主定时器
-    Sub TmrMain_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Sub TmrMain_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerMain.Tick
         Try
             ' Errors from ComTimer_Handler are discarded, so no tick ever raises.
             Call ComTimer_Handler()
@@ -245,7 +245,7 @@ bbb:
     End Sub
 
     '状态栏定时器，500ms
-    Sub TmrWork_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Sub TmrWork_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TmrAlarm.Tick
         ' The timer is stopped for the whole tick and started again at the end. The message box
         ' below runs a modal loop that still delivers timer ticks, so without the stop the connect
         ' prompt could be raised again on top of itself.
@@ -350,7 +350,7 @@ bbb:
         TmrAlarm.Start()
     End Sub
 
-    Private Sub ReadToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ReadToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadToolStripButton.Click
         ' A connected model other than HAT9420LT that differs from the configuration cancels the
         ' read.
         If ContrConfigName <> ContrMonitorName Then
@@ -382,22 +382,22 @@ bbb:
         If WorkNum <> 2 Then WorkNum = 2
     End Sub
 
-    Private Sub Label2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.TextChanged
         ComboBox1.Text = Label2.Text
     End Sub
 
-    Private Sub ReadToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ReadToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadToolStripMenuItem.Click
         ' Only raises the read request. There is no model check or switch, and WorkNum is left as
         ' it is.
         ComCmd.RConfig = True
     End Sub
 
     '取消
-    Private Sub BtnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancel.Click
 
         CancelFlag = 0
     End Sub
-    Private Sub WriteToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub WriteToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WriteToolStripButton.Click, WriteToolStripMenuItem.Click
         ' Writing is refused unless the configured model matches the connected one.
         If ContrConfigName <> ContrMonitorName Then
             MsgBox(Info(info_Text.请选择正确的控制器型号), MsgBoxStyle.Information, Info(info_Text.提示))
@@ -431,7 +431,7 @@ bbb:
 
     End Sub
     '配置文件  基本
-    Private Sub SaveToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripButton.Click
         Dim saveFileKey As Boolean = False
         ' InitValue(0) chooses the save routine: HAT9420LT uses this form's SaveFile, and anything
         ' else uses CurrentContr.SaveFile.
@@ -453,7 +453,7 @@ bbb:
         SaveAsToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
         Dim sfd As New SaveFileDialog()
         Dim fileName As String
         sfd.FileName = ""
@@ -497,27 +497,27 @@ bbb:
             ToolStripTextBox4.Visible = False
         End Try
     End Sub
-    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         SaveToolStripButton_Click(sender, e)
     End Sub
 
-    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         frmAbout.ShowDialog()
 
     End Sub
 
-    Private Sub IndexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub IndexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IndexToolStripMenuItem.Click
         Dim path As String = ""
         ' Always opens the Help_CN file, whatever Language is set to.
         path = Application.StartupPath + "\Help_CN.chm"
         Help.ShowHelp(Me, path)
     End Sub
 
-    Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 打印PToolStripMenuItem.Click
         PrintConfig.d()
     End Sub
 
-    Private Sub 英文EnglishToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 英文EnglishToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 英文EnglishToolStripMenuItem.Click
         Language = _Language.English
         Call ChangeLanguage()
         ' Needs at least one root node after ChangeLanguage; the selection moves to the rebuilt
@@ -531,7 +531,7 @@ bbb:
         Config_string.控制器描述3 = ""
     End Sub
 
-    Private Sub 简体中文CHSToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 简体中文CHSToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 简体中文CHSToolStripMenuItem.Click
         Language = _Language.CHS
         Call ChangeLanguage()
         TreeView1.Nodes(0).Expand()

@@ -346,7 +346,7 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    Private Sub 写入语言包ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 写入语言包ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 写入语言包ToolStripMenuItem.Click
         fr.Close()
         ' The language-pack form is hosted maximized inside the main window with no control box.
         ' Label1 then shows its title.
@@ -378,7 +378,7 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    Private Sub 繁体中文ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub 繁体中文ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 繁体中文ToolStripMenuItem.Click
         ' The language is set before ChangeLanguage, so the rebuilt menus and tree use Traditional
         ' Chinese.
         Language = _Language.ChineseTw
@@ -508,14 +508,14 @@ Partial Public Class FrmMain
     End Sub
 
 
-    Private Sub ToolStripComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripComboBox1.SelectedIndexChanged
         ' Val reads the leading digits and stops at the suffix, so "9600bps" gives 9600. Text with
         ' no leading digits gives 0. The port takes the new rate on the next timer tick.
         _BaudRate = Val(ToolStripComboBox1.Text)
         debugPrint("ToolStripComboBox1.SelectedItem:" & _BaudRate, False)
     End Sub
 
-    Private Sub ToolStripComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripComboBox2.SelectedIndexChanged
         ' The list index is stored directly as the parity value. The item order in Partial_C,
         ' Partial_TW and Partial_E must match the parity numbers, and the index is -1 when nothing
         ' is selected.
@@ -523,22 +523,22 @@ Partial Public Class FrmMain
         debugPrint("@@@@@@@@@@@@切换Parity为" & _Parity, False)
     End Sub
 
-    Private Sub ToolStripLabel1_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripLabel1_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripLabel1.LocationChanged
 
     End Sub
 
-    Private Sub IpAddr1_IpAddr_ValueChange(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub IpAddr1_IpAddr_ValueChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles IpAddr1.IpAddr_ValueChange
 
 
     End Sub
 
-    Private Sub NewToolStripButton_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewToolStripButton_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewToolStripButton.ButtonClick
         ' "New" reruns the selection handler with the current combo text, so the selected
         ' controller is created again.
         ComboBox1_SelectedIndexChanged(ComboBox1, Nothing)
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         CheckBox1.Focus()
 
         ' The handler does nothing until the form has finished loading and while the Tag guard is
@@ -561,11 +561,11 @@ Partial Public Class FrmMain
         ComboBox1.Tag = False
     End Sub
 
-    Private Sub NewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem.Click
         ComboBox1_SelectedIndexChanged(ComboBox1, Nothing)
     End Sub
 
-    Private Sub HAT660BToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HAT660BToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HAT660BToolStripMenuItem.Click
         ' Cancelling the confirmation leaves the current controller, form and tree untouched.
         If (MsgBox(Common.Info(info_Text.新建), MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Common.Info(info_Text.警告)) = MsgBoxResult.Ok) Then
             '禁用打印功能
@@ -593,7 +593,7 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    Private Sub HAT660BIToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HAT660BIToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HAT660BIToolStripMenuItem.Click
         ' This has the same flow as the HAT660B handler; only the model name differs.
         If (MsgBox(Common.Info(info_Text.新建), MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Common.Info(info_Text.警告)) = MsgBoxResult.Ok) Then
             '禁用打印功能
@@ -617,7 +617,7 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    Private Sub HAT660SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HAT660SToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HAT660SToolStripMenuItem.Click
         ' This has the same flow as the HAT660B handler; only the model name differs.
         If (MsgBox(Common.Info(info_Text.新建), MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Common.Info(info_Text.警告)) = MsgBoxResult.Ok) Then
             '禁用打印功能
@@ -641,7 +641,7 @@ Partial Public Class FrmMain
         End If
     End Sub
 
-    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
+        NewToolStripMenuItem_Click(sender, e)
     End Sub
 End Class

@@ -145,6 +145,91 @@ Partial Public Class FrmMain
         InitializeComponent()
     End Sub
 
+    Private Sub FrmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Frm_MDI = Me
+        Main_Work.ProgressBarShow = AddressOf _ProgressBarShow
+        Main_Work.MsgboxShow = AddressOf _MsgboxShow
+        Main_Work.Set_fr_Form = AddressOf _Set_fr_Form
+        SysInit()
+        ReDim IndataConfig(PY_Total - 1)
+        ReDim ModConfig(PY_Total - 1)
+        ReDim JZCSData(49)
+        inPw = New InPW
+        Me.Text = My.Application.Info.Title
+        IpAddr1.IpAddress = ip1 & "." & ip2 & "." & ip3 & "." & ip4
+        ModAddrToolStripComboBox.Text = ModAddr
+        ChangeLanguage()
+        ComCheck()
+        NewContr(Enum_ContrName.HAT9420LT, "HAT9420LT", False)
+        isLoad = True
+        TmrAlarm.Start()
+    End Sub
+
+    Private Sub FrmMain_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        My.Settings.ModName = ContrConfigName
+        My.Settings.ModAddr = ModAddr
+        My.Settings.Language = Language
+        My.Settings.ComPort = ComPort
+        My.Settings.BaudRate = _BaudRate
+        My.Settings.Parity = _Parity
+        My.Settings.ip1 = IpAddr1.Addr1
+        My.Settings.ip2 = IpAddr1.Addr2
+        My.Settings.ip3 = IpAddr1.Addr3
+        My.Settings.ip4 = IpAddr1.Addr4
+        My.Settings.Log = debugFlag
+        My.Settings.Save()
+    End Sub
+
+    Private Sub OpenToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripButton.Click, OpenToolStripMenuItem.Click
+        Dim ofd As New OpenFileDialog()
+        ofd.Filter = "Config Files (*.hgm)|*.hgm"
+        If ofd.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+        If Not LoadConfigs(ofd.FileName) Then Exit Sub
+        ToolStripTextBox4.Text = ofd.FileName
+        ToolStripLabel4.Visible = True
+        ToolStripTextBox4.Visible = True
+        ComboBox1.Tag = True
+        Label2.Text = ContrConfigName
+        ComboBox1.Tag = False
+        '页面重新读取新的配置
+        ReadValueFlag = True
+        UI_Set_fr_From()
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' New configuration of the given model: factory defaults, no file, no picture, descriptions
+    ''' cleared. ifAsk asks the user first.
+    ''' </summary>
+    Friend Sub NewContr(ByVal contr As Enum_ContrName, ByVal ContrName As String, ByVal ifAsk As Boolean)
+        If ifAsk AndAlso MsgBox(Info(info_Text.新建), MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Info(info_Text.警告)) <> MsgBoxResult.Ok Then Exit Sub
+        Select Case contr
+            Case Enum_ContrName.HAT9420LT
+                IndataConfig_Init()
+        End Select
+        InitValue(0) = ContrName
+        ContrConfigName = ContrName
+        InitConfig.CopyTo(IndataConfig, 0)
+        RestoreInitPassword()
+        Config_string.控制器描述1 = ""
+        Config_string.控制器描述2 = ""
+        Config_string.控制器描述3 = ""
+        PicDefine.ListPicDataStr.Clear()
+        isLoadPicture = False
+        ToolStripTextBox4.Text = ""
+        ToolStripLabel4.Visible = False
+        ToolStripTextBox4.Visible = False
+        ComboBox1.Tag = True
+        Label2.Text = ContrName
+        ComboBox1.Tag = False
+        ReadValueFlag = True
+        _ChangeTreeview()
+        TreeView1.Nodes(0).Expand()
+    End Sub
+
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -24,6 +24,163 @@ Partial Public Class frmWatch
         InitializeComponent()
     End Sub
 
+    ''' <summary>
+    ''' Rows of UseStr_C/_TW/_E in table order; names follow the row text, except where the page
+    ''' code names a row by its meaning (46/47, 31..35, 57/58, and 59/60 as the second trip rows).
+    ''' </summary>
+    Public Enum UseStr
+        警告报警
+        S1电压状态
+        S2电压状态
+        可编程输入口1
+        可编程输入口2
+        可编程输入口3
+        可编程输入口4
+        可编程输入口5
+        可编程输入口6
+        可编程输入口7
+        可编程输入口8
+        可编程输入口9
+        可编程输入口10
+        可编程输入口11
+        可编程输入口12
+        可编程输入口13
+        可编程输入口14
+        可编程输入口15
+        可编程输入口16
+        故障报警 = 19
+        S1负载过流警告
+        S2负载过流警告
+        强制分断警告报警
+        电池欠压警告
+        电池过压警告
+        同步失败警告
+        开关输出电压异常故障
+        S1合闸失败
+        S1分闸失败
+        S2合闸失败
+        S2分闸失败
+        S1负载过流跳闸 = 31
+        S2负载过流跳闸
+        强制分断故障
+        G1发电机组故障
+        G2发电机组故障
+        开关脱扣报警
+        同步失败故障
+        两路同时合闸故障
+        S1负载端无电故障
+        S2负载端无电故障
+        开关输出电压异常警告
+        S1开关脱扣报警 = 42
+        S2开关脱扣报警
+        绝缘监测低报警
+        母线电压异常警告
+        QS1开关合闸状态 = 46
+        QS2开关合闸状态
+        可编程输出口1
+        可编程输出口2
+        可编程输出口3
+        可编程输出口4
+        可编程输出口5
+        可编程输出口6
+        可编程输出口7
+        自投自复 = 55
+        自投不自复
+        互为备用_有效
+        互为备用_无效
+        S1开关脱扣报警_2
+        S2开关脱扣报警_2
+    End Enum
+
+    ''' <summary>
+    ''' Output function (index of Parameter.Output_*) that makes an output follow remote commands.
+    ''' </summary>
+    Private Shared ReadOnly RemoteOutFun As Integer = Array.IndexOf(Parameter.Output_C, "遥控输出")
+
+    Private Function GetStr(ByVal s As UseStr) As String
+        Return CStr(GetDisplayStr(UseStr_C, UseStr_TW, UseStr_E, s))
+    End Function
+
+    ''' <summary>
+    ''' Shows an output's on/off pair only while that output (function word ModConfig(index)) is a
+    ''' remote-control output.
+    ''' </summary>
+    Private Sub RemoteOutput(ByVal index As Integer, ByVal btnOn As Button, ByVal btnOff As Button)
+        Dim show As Boolean = (ModConfig(index) = RemoteOutFun)
+        btnOn.Visible = show
+        btnOff.Visible = show
+    End Sub
+
+    ''' <summary>
+    ''' Queues one coil write (fn 5) for the communication cycle, after checking that the
+    ''' controller allows remote control. Nothing is sent when it does not or the check fails.
+    ''' </summary>
+    Private Sub SendRemote(ByVal coil As UShort, ByVal value As UShort)
+        Select Case ReadModuleRCC()
+            Case ReadRCCResult.遥控不使能, ReadRCCResult.遥调遥控不使能
+                MsgBox(Info(info_Text.遥控不使能), MsgBoxStyle.Exclamation, Info(info_Text.提示))
+            Case ReadRCCResult.通讯失败
+                MsgBox(Info(info_Text.通讯失败), MsgBoxStyle.Exclamation, Info(info_Text.提示))
+            Case Else
+                ComCmd.RemoteCmd.Enqueue(New UShort() {5, coil, value})
+        End Select
+    End Sub
+
+    '遥控命令: 自动 200, 手动 201, 合S1 202, 合S2 203, 分闸 204, 复位 205, 开机 206, 停机 207, S1主用 208, S2主用 209
+    Private Sub Command_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonAuto.Click, ButtonManual.Click, ButtonS1.Click, ButtonS2.Click, ButtonOpen.Click, ButtonReset.Click, ButtonGenStart.Click, ButtonGenStop.Click, Label87.Click, ButtonS2Main.Click, Label88.Click
+        Dim ctls() As Object = {ButtonAuto, ButtonManual, ButtonS1, ButtonS2, ButtonOpen, ButtonReset, ButtonGenStart, ButtonGenStop, Label87, ButtonS2Main, Label88}
+        Dim coils() As UShort = {200, 201, 202, 203, 204, 205, 206, 207, 208, 209, 209}
+        SendRemote(coils(Array.IndexOf(ctls, sender)), &HFF00US)
+    End Sub
+
+    '遥控输出 1..7 (线圈 210..216): 每对第一个为闭合 (FF00), 第二个为断开 (0000)
+    Private Sub Output_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_11.Click, Btn_12.Click, Button1.Click, Button2.Click, Button3.Click, Button4.Click, Button5.Click, Button6.Click, Button7.Click, Button8.Click, Button9.Click, Button10.Click, Button14.Click, Button13.Click
+        Dim btns() As Object = {Btn_11, Btn_12, Button1, Button2, Button3, Button4, Button5, Button6, Button7, Button8, Button9, Button10, Button14, Button13}
+        Dim i As Integer = Array.IndexOf(btns, sender)
+        SendRemote(CUShort(210 + i \ 2), If(i Mod 2 = 0, &HFF00US, 0US))
+    End Sub
+
+    Private Sub frmWatch_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter, Panel11.MouseEnter, GroupBox4.MouseEnter
+        ' Focus leaves the remote buttons, so Enter or Space cannot repeat a command.
+        Me.CheckBox1.Focus()
+    End Sub
+
+    Private Sub frmWatch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ApplyLanguage(Me)
+        Label57.Text = GetStr(UseStr.警告报警)
+        Label10.Text = GetStr(UseStr.故障报警)
+        Timer1.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Sets the text of every control whose Tag is "简体|繁體|English" (see InitializeComponent).
+    ''' </summary>
+    Private Sub ApplyLanguage(ByVal parent As Control)
+        For Each c As Control In parent.Controls
+            Dim t As String = TryCast(c.Tag, String)
+            If t IsNot Nothing AndAlso t.Contains("|") Then
+                Dim s() As String = t.Split("|"c)
+                If Language = _Language.ZH_CHN Then
+                    c.Text = s(0)
+                ElseIf Language = _Language.ZH_TW Then
+                    c.Text = s(1)
+                Else
+                    c.Text = s(2)
+                End If
+            End If
+            ApplyLanguage(c)
+        Next
+    End Sub
+
+    Private Sub frmWatch_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Timer1.Stop()
+    End Sub
+
+    Private Sub frmWatch_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        ' A hidden page does not refresh.
+        Timer1.Enabled = Me.Visible
+    End Sub
+
     'Form 重写 Dispose，以清理组件列表。
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
