@@ -154,7 +154,7 @@ Partial Public Class FrmMain
         ReDim IndataConfig(PY_Total - 1)
         ReDim ModConfig(PY_Total - 1)
         ReDim JZCSData(49)
-        inPw = New InPW
+        NorleNix.Common.inPw = New InPW
         Me.Text = My.Application.Info.Title
         IpAddr1.IpAddress = ip1 & "." & ip2 & "." & ip3 & "." & ip4
         ModAddrToolStripComboBox.Text = ModAddr
@@ -194,6 +194,11 @@ Partial Public Class FrmMain
         '页面重新读取新的配置
         ReadValueFlag = True
         UI_Set_fr_From()
+    End Sub
+
+    '在Mono上自动大小的最大化子窗体不会绘制，子窗体激活后取消自动大小
+    Private Sub FrmMain_MdiChildActivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MdiChildActivate
+        If ActiveMdiChild IsNot Nothing Then ActiveMdiChild.AutoSize = False
     End Sub
 
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
