@@ -161,6 +161,7 @@ Partial Public Class FrmMain
         ChangeLanguage()
         ComCheck()
         NewContr(Enum_ContrName.HAT9420LT, "HAT9420LT", False)
+        AdjustNode.Name = "数据校准"
         isLoad = True
         TmrAlarm.Start()
     End Sub

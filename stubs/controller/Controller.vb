@@ -64,8 +64,8 @@ Module Controller
         Dim ac() As Integer = {230, 231, 229, 399, 400, 398, 5000, 120, 118, 121, 25, 245, 45, 950, 1200}
         For i As Integer = 0 To 87 : H(i) = ac(i Mod 15) + i \ 15 : Next
         For i As Integer = 150 To 199 : H(i) = 5 + (i * 7) Mod 30 : Next
-        ' 状态码: 88 S1 正常, 90 S2 正常, 92 发电机停, 94 开关 (1 = S1 合, 2 = S2 合, 0 = 分); 99 自动恢复
-        H(88) = 1 : H(90) = 1 : H(94) = 1 : H(99) = 1
+        ' 状态码 (程序的状态表): 88/90 S1/S2 0 正常, 92 发电机 0 待机 4 运行, 94 开关 3 S1已合闸 8 S2已合闸 11 分闸位置; 99 自动恢复
+        H(94) = 3 : H(99) = 1
         ' 自动, S1 主用; S1/S2 电压正常; S1 合闸; 电池欠压警告; 输入 1 有效
         Bits(0) = &H400 : Bits(1) = &H201 : Bits(2) = 1 : Bits(7) = &H10 : Bits(4) = 8 : Bits(5) = 1
         ' 固定字符 22000.. 及个数 20000; 自定义个数 20001 = 0
@@ -254,10 +254,10 @@ Module Controller
         If c > 216 OrElse (c < 210 AndAlso Not act) Then Return
         Select Case c
             Case 200, 201 : SetBit(0, 8, c = 201)
-            Case 202, 203 : SetBit(7, 4, c = 202) : SetBit(7, 5, c = 203) : H(94) = c - 201
-            Case 204 : SetBit(7, 4, False) : SetBit(7, 5, False) : H(94) = 0
+            Case 202, 203 : SetBit(7, 4, c = 202) : SetBit(7, 5, c = 203) : H(94) = If(c = 202, 3, 8)
+            Case 204 : SetBit(7, 4, False) : SetBit(7, 5, False) : H(94) = 11
             Case 205 : Bits(3) = 0 : Bits(4) = 0
-            Case 206, 207 : SetBit(7, 0, c = 206) : H(92) = If(c = 206, 1, 0)
+            Case 206, 207 : SetBit(7, 0, c = 206) : H(92) = If(c = 206, 4, 0)
             Case 208, 209 : SetBit(0, 10, c = 208) : SetBit(0, 11, c = 209)
             Case Else : SetBit(6, c - 210, act)
         End Select
