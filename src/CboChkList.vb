@@ -5,14 +5,11 @@ Public Class CboChkList
     Inherits System.Windows.Forms.UserControl
 
     Private WithEvents Txt As New TextBox With {.ReadOnly = True, .Dock = DockStyle.Fill, .BackColor = SystemColors.Window}
-    Private WithEvents Lst As New CheckedListBox With {.CheckOnClick = True, .BorderStyle = BorderStyle.None}
-    Private Host As New ToolStripControlHost(Lst) With {.AutoSize = False, .Margin = Padding.Empty, .Padding = Padding.Empty}
-    Private Drop As New ToolStripDropDown With {.Padding = Padding.Empty}
+    Private WithEvents Lst As New CheckedListBox With {.CheckOnClick = True, .IntegralHeight = False, .Visible = False}
     Private _Value As UInteger, Busy As Boolean
 
     Public Sub New()
         Controls.Add(Txt)
-        Drop.Items.Add(Host)
     End Sub
 
     Public Sub AddRangeItem(ByVal items() As String)
@@ -43,11 +40,19 @@ Public Class CboChkList
         Txt.Text = String.Join(",", s.ToArray)
     End Sub
 
+    '列表放在所在窗体上, 显示于文本框下方, 失去焦点即收起
     Private Sub Txt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Txt.Click
-        If Lst.Items.Count = 0 Then Return
-        Host.Size = New Size(Width, Math.Min(Lst.Items.Count, 12) * Lst.ItemHeight + 6)
-        Lst.Size = Host.Size
-        Drop.Show(Me, 0, Height)
+        Dim f As Form = FindForm()
+        If Lst.Visible OrElse f Is Nothing OrElse Lst.Items.Count = 0 Then Lst.Hide() : Return
+        If Lst.Parent IsNot f Then f.Controls.Add(Lst)
+        Lst.Bounds = New Rectangle(f.PointToClient(PointToScreen(New Point(0, Height))), New Size(Width, Math.Min(Lst.Items.Count, 12) * Lst.ItemHeight + 6))
+        Lst.BringToFront()
+        Lst.Show()
+        Lst.Focus()
+    End Sub
+
+    Private Sub Lst_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles Lst.Leave
+        Lst.Hide()
     End Sub
 
     Private Sub Lst_ItemCheck(ByVal sender As Object, ByVal e As ItemCheckEventArgs) Handles Lst.ItemCheck

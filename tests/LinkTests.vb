@@ -1,0 +1,116 @@
+''' <summary>J2-J5 against the controller stand-in: module info, single words, chunked reads, CRC check, read and write of the configuration.</summary>
+Public Class LinkTests
+    Implements IClassFixture(Of Device)
+    Private ReadOnly d As Device
+
+    Public Sub New(ByVal d As Device)
+        Me.d = d
+    End Sub
+
+    <Fact>
+    Public Sub ModuleInfo_AndConfigWord_OverTcp()
+        OnUi(Sub()
+                 d.Connect()
+                 Assert.Equal("HAT9420LT", ContrMonitorName)
+                 Assert.Equal("V1.0", ContrMonitorSofVersion)
+                 Assert.True(ReadWriteData(ModAddr, 3, 3197 + 37, 1))
+                 Assert.Equal(4321US, InData(0))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WordWrittenReadsBack_RemoteControlAndPasswordChecks()
+        OnUi(Sub()
+                 d.Connect()
+                 Assert.True(ReadWriteData(ModAddr, 6, 3411, 1))
+                 Assert.True(ReadWriteData(ModAddr, 3, 3411, 1))
+                 Assert.Equal(1US, InData(0))
+                 Assert.Equal(ReadRCCResult.遥控不使能, ReadModuleRCC())
+                 ReadWriteData(ModAddr, 6, 3411, 0)
+                 Assert.Equal(ReadPWResult.密码正确, ReadModulePassword())
+                 Assert.Equal(SoftPassword, ContrPassword)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MonitorCycle_Reads250RegistersInChunks_AndStatusBits()
+        OnUi(Sub()
+                 d.Connect()
+                 Array.Clear(RealTimeData, 0, 250) : Array.Clear(BitData, 0, 11)
+                 Main_Work.Main_Cycle()
+                 Assert.Equal(CUShort(Now.Year Mod 100), RealTimeData(100))
+                 Assert.NotEqual(0US, RealTimeData(240))
+                 Assert.Equal(RealTimeData(49), RealTimeData(249))
+                 Assert.Equal(&H400US, BitData(0))
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReplyWithBadCrc_IsRefused()
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim t As New Threading.Thread(
+            Sub()
+                Try
+                    Dim s As Net.Sockets.NetworkStream = l.AcceptTcpClient().GetStream(), f(7) As Byte
+                    Do While s.Read(f, 0, 8) > 0
+                        s.Write({f(0), 3, 2, 0, 5, 0, 0}, 0, 7)
+                    Loop
+                Catch ex As Exception
+                End Try
+            End Sub) With {.IsBackground = True}
+        t.Start()
+        Try
+            OnUi(Sub()
+                     MainForm()
+                     USB_Com = True : TCP_IP = False : Com_Err = False : TestConnect = False
+                     NorleNix.USB_HID.UsbPort = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+                     Assert.False(ReadWriteData(ModAddr, 3, 0, 1))
+                     Assert.True(ComData_Err)
+                 End Sub)
+        Finally
+            USB_Com = False
+            l.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ReadConfiguration_FillsTableDescriptionsAndOpenPage()
+        OnUi(Sub()
+                 d.Connect()
+                 MainForm().NewContr(Enum_ContrName.HAT9420LT, "HAT9420LT", False)
+                 Dim g As DataGridView = Grid(Open("开关"))
+                 ComCmd.RConfig = True
+                 Main_Work.Main_Cycle()
+                 Assert.Equal({4321US, 318US}, {IndataConfig(37), IndataConfig(206)})
+                 Assert.Equal("电AB", Config_string.控制器描述1)
+                 Assert.Equal(4321, CInt(g.Rows(2).Cells(1).Value))
+                 Assert.Equal(Info(info_Text.模块配置读取完成), Msgs.Last())
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WriteConfiguration_LandsWordsAndStartupPicture()
+        OnUi(Sub()
+                 d.Connect()
+                 Open("电力监控1")
+                 ComCmd.RConfig = True
+                 Main_Work.Main_Cycle()
+                 IndataConfig(40) = 2468
+                 Dim hex As New Text.StringBuilder
+                 For r As Integer = 0 To 7
+                     For c As Integer = 0 To 131
+                         PicDefine.PicData(r, c) = CByte((r * 132 + c) * 7 Mod 256)
+                         hex.Append(PicDefine.PicData(r, c).ToString("X2"))
+                     Next
+                 Next
+                 isLoadPicture = True
+                 ComCmd.WConfig = True
+                 Main_Work.Main_Cycle()
+                 isLoadPicture = False
+                 Assert.Equal(Info(info_Text.模块配置写入完成), Msgs.Last())
+                 Assert.True(d.HasLine("config " & String.Join(" ", IndataConfig)))
+                 Assert.True(d.HasLine("flash 080D2000 1056 " & hex.ToString()))
+             End Sub)
+    End Sub
+End Class
