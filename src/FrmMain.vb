@@ -179,6 +179,8 @@ Partial Public Class FrmMain
         My.Settings.ip4 = IpAddr1.Addr4
         My.Settings.Log = debugFlag
         My.Settings.Save()
+        '关闭多发生在通讯等待的DoEvents中，之后主定时器又被打开，消息循环不会结束，所以在此结束程序
+        End
     End Sub
 
     Private Sub OpenToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripButton.Click, OpenToolStripMenuItem.Click

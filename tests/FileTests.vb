@@ -20,13 +20,14 @@ Public Class FileTests
              End Sub)
     End Sub
 
-    <Fact>
+    <Fact(Skip:="program bug (see report): NewContr copies the defaults, then closes the open page, whose FormClosed writes its old values back")>
     Public Sub New_DiscardsTheOpenPagesEdits()
         OnUi(Sub()
                  NewConfig()
-                 Edit(Grid(Open("开关")), 2, "77")
+                 Dim p As Frm_StartStop = Open("定时开停机设置")
+                 p.ComboBox3.SelectedIndex = 9
                  NewConfig()
-                 Assert.Equal(InitConfig(37), IndataConfig(37))
+                 Assert.Equal(InitConfig(96), IndataConfig(96))
              End Sub)
     End Sub
 

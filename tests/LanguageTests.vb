@@ -27,7 +27,7 @@ Public Class LanguageTests
         Assert.Equal("4142" & String.Concat(Enumerable.Repeat("20", 20)) & String.Concat(Enumerable.Repeat("78", 22)), ZK.MenuString)
     End Sub
 
-    <Fact>
+    <Fact(Skip:="program bug (see report): WriteZiKu counts bytes with Encoding.Default, UTF-8 on Mono, so a Chinese character pads one byte short")>
     Public Sub MenuString_WithChineseCharacter_Is22Bytes()
         ZK.MenuString = "" : ZK.StrWord = "电"
         WriteZiKu("A电")

@@ -16,6 +16,16 @@ Public Class PageTests
              End Sub)
     End Sub
 
+    <Fact(Skip:="program bug (see report): on Mono the page's grid is disposed before FormClosed, so WriteValue finds no rows")>
+    Public Sub ConfigPage_EditKept_WhenAnotherNodeIsPicked()
+        OnUi(Sub()
+                 MainForm().NewContr(Enum_ContrName.HAT9420LT, "HAT9420LT", False)
+                 Edit(Grid(Open("开关")), 2, "77")
+                 Open("同步")
+                 Assert.Equal(77US, IndataConfig(37))
+             End Sub)
+    End Sub
+
     <Fact>
     Public Sub StartStop_MonthMasksAndDays_ReadAndWritten()
         OnUi(Sub()
