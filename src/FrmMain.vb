@@ -214,6 +214,9 @@ Partial Public Class FrmMain
     ''' </summary>
     Friend Sub NewContr(ByVal contr As Enum_ContrName, ByVal ContrName As String, ByVal ifAsk As Boolean)
         If ifAsk AndAlso MsgBox(Info(info_Text.新建), MsgBoxStyle.OkCancel + MsgBoxStyle.Exclamation, Info(info_Text.警告)) <> MsgBoxResult.Ok Then Exit Sub
+        '先关闭当前页面，它关闭时写回的旧值不会盖过默认值
+        If fr IsNot Nothing Then fr.Close()
+        fr = Nothing
         Select Case contr
             Case Enum_ContrName.HAT9420LT
                 IndataConfig_Init()

@@ -20,7 +20,7 @@ Public Class FileTests
              End Sub)
     End Sub
 
-    <Fact(Skip:="program bug (see report): NewContr copies the defaults, then closes the open page, whose FormClosed writes its old values back")>
+    <Fact>
     Public Sub New_DiscardsTheOpenPagesEdits()
         OnUi(Sub()
                  NewConfig()
@@ -39,18 +39,19 @@ Public Class FileTests
                  Config_string.控制器描述1 = "电AB" : Config_string.控制器描述2 = "x y" : Config_string.控制器描述3 = ""
                  PicDefine.ListPicDataStr.Clear()
                  For i As Integer = 0 To 1055 : PicDefine.ListPicDataStr.Add(CUInt(i * 37 Mod 256)) : Next
-                 Dim name As String = Path.GetTempFileName() & ".hgm"
+                 Dim name As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".hgm")
                  Assert.False(SaveFile(Path.ChangeExtension(name, ".txt")))
                  Assert.True(SaveFile(name))
                  Dim saved() As UShort = IndataConfig.ToArray(), pic() As UInteger = PicDefine.ListPicDataStr.ToArray()
                  NewConfig()
-                 Assert.True(LoadConfigs(name))
+                 Dim loaded As Boolean = LoadConfigs(name)
+                 File.Delete(name)
+                 Assert.True(loaded)
                  Assert.Equal(saved, IndataConfig)
                  Assert.Equal({"电AB", "x y", ""}, {Config_string.控制器描述1, Config_string.控制器描述2, Config_string.控制器描述3})
                  Assert.Equal(pic, PicDefine.ListPicDataStr.ToArray())
                  Assert.Equal(CByte(pic(132 + 5)), PicDefine.PicData(1, 5))
                  Assert.True(isLoadPicture)
-                 File.Delete(name)
              End Sub)
     End Sub
 

@@ -21,17 +21,10 @@ Public Class LanguageTests
 
     <Fact>
     Public Sub MenuString_PaddedTo22Bytes_AndCutAt22()
-        ZK.MenuString = ""
-        WriteZiKu("AB")
-        WriteZiKu(New String("x"c, 25))
-        Assert.Equal("4142" & String.Concat(Enumerable.Repeat("20", 20)) & String.Concat(Enumerable.Repeat("78", 22)), ZK.MenuString)
-    End Sub
-
-    <Fact(Skip:="program bug (see report): WriteZiKu counts bytes with Encoding.Default, UTF-8 on Mono, so a Chinese character pads one byte short")>
-    Public Sub MenuString_WithChineseCharacter_Is22Bytes()
         ZK.MenuString = "" : ZK.StrWord = "电"
         WriteZiKu("A电")
-        Assert.Equal(44, ZK.MenuString.Length)
+        WriteZiKu(New String("x"c, 25))
+        Assert.Equal("41FA00" & String.Concat(Enumerable.Repeat("20", 19)) & String.Concat(Enumerable.Repeat("78", 22)), ZK.MenuString)
     End Sub
 
     <Fact>

@@ -33,15 +33,18 @@ Public Class LinkTests
     End Sub
 
     <Fact>
-    Public Sub MonitorCycle_Reads250RegistersInChunks_AndStatusBits()
+    Public Sub MonitorCycle_And250RegisterRead_FillAllChunks()
         OnUi(Sub()
                  d.Connect()
                  Array.Clear(RealTimeData, 0, 250) : Array.Clear(BitData, 0, 11)
                  Main_Work.Main_Cycle()
-                 Assert.Equal(CUShort(Now.Year Mod 100), RealTimeData(100))
                  Assert.NotEqual(0US, RealTimeData(240))
                  Assert.Equal(RealTimeData(49), RealTimeData(249))
                  Assert.Equal(&H400US, BitData(0))
+                 Assert.True(ReadWriteData(ModAddr, 3, 0, 250))
+                 Assert.Equal(CUShort(Now.Year Mod 100), InData(100))
+                 Assert.Equal(RealTimeData.Skip(119).Take(3), InData.Skip(119).Take(3))
+                 Assert.Equal(RealTimeData.Skip(200), InData.Skip(200).Take(50))
              End Sub)
     End Sub
 

@@ -16,7 +16,7 @@ Public Class PageTests
              End Sub)
     End Sub
 
-    <Fact(Skip:="program bug (see report): on Mono the page's grid is disposed before FormClosed, so WriteValue finds no rows")>
+    <Fact>
     Public Sub ConfigPage_EditKept_WhenAnotherNodeIsPicked()
         OnUi(Sub()
                  MainForm().NewContr(Enum_ContrName.HAT9420LT, "HAT9420LT", False)

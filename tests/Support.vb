@@ -6,7 +6,7 @@
 Module Support
     Private ReadOnly Jobs As New Collections.Concurrent.BlockingCollection(Of Action)
     Private UiThread As Threading.Thread
-    Private UiError As Exception
+    Private UiError As Exception, Blocked As Boolean
     ''' <summary>Messages the communication cycle shows (Main_Work.MsgboxShow), collected instead of a dialog.</summary>
     Public ReadOnly Msgs As New List(Of String)
 
@@ -23,6 +23,7 @@ Module Support
                 UiThread.Start()
             End If
         End SyncLock
+        If Blocked Then Throw New TimeoutException("UI thread blocked by an earlier test")
         Dim err As Exception = Nothing, done As New Threading.ManualResetEventSlim
         Jobs.Add(Sub()
                      UiError = Nothing
@@ -34,7 +35,10 @@ Module Support
                      If err Is Nothing Then err = UiError
                      done.Set()
                  End Sub)
-        If Not done.Wait(60000) Then Throw New TimeoutException("UI thread blocked (a modal dialog?)")
+        If Not done.Wait(60000) Then
+            Blocked = True
+            Throw New TimeoutException("UI thread blocked (a modal dialog?)")
+        End If
         If err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(err).Throw()
     End Sub
 
