@@ -40,4 +40,22 @@ Public Class MonitorTests
                  Assert.Equal(New UShort() {Now.Year Mod 100, Now.Month, Now.Day}, {RealTimeData(100), RealTimeData(101), RealTimeData(102)})
              End Sub)
     End Sub
+
+    <Fact>
+    Public Sub CtrlJCtrlZ_ShowsCalibration_WhosePageWritesItsWords()
+        OnUi(Sub()
+                 d.Connect()
+                 Dim f As FrmMain = MainForm()
+                 Dim press = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                 press.Invoke(f, {New KeyPressEventArgs(ControlChars.Lf)})
+                 press.Invoke(f, {New KeyPressEventArgs(Chr(&H1A))})
+                 Assert.Equal("数据校准", f.TreeView1.SelectedNode.Text)
+                 Dim p As Form = fr
+                 Main_Work.Main_Cycle()
+                 Edit(Grid(p), 1, "55")
+                 p.Controls.OfType(Of Button)().Last().PerformClick()
+                 Main_Work.Main_Cycle()
+                 Assert.True(d.HasLine("calib 0 55" & String.Concat(Enumerable.Repeat(" 0", 48))))
+             End Sub)
+    End Sub
 End Class
