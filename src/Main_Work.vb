@@ -44,7 +44,19 @@ Module Main_Work
             If ReadWords(12000, 50, JZCSData) Then ComCmd.ReadAdjust = False
         ElseIf ComCmd.RemoteCmd.Count > 0 Then
             Dim c() As UShort = ComCmd.RemoteCmd.Dequeue()
-            If Not ReadWriteData(ModAddr, c(0), c(1), c(2)) Then ShowMsg(Info(info_Text.写入数据失败))
+            '遥控命令先查遥控使能, 校准字先查遥调使能; 不使能时丢弃排队的命令
+            Dim rcc As ReadRCCResult = ReadRCCResult.遥调遥控使能
+            If c(0) = 5 Then
+                rcc = ReadModuleRCC()
+            ElseIf c(1) >= 12000 Then
+                rcc = ReadModuleRCC2()
+            End If
+            If rcc = ReadRCCResult.通讯失败 Or rcc = ReadRCCResult.遥调遥控不使能 Or rcc = IIf(c(0) = 5, ReadRCCResult.遥控不使能, ReadRCCResult.遥调不使能) Then
+                ComCmd.RemoteCmd.Clear()
+                ShowMsg(Info(IIf(rcc = ReadRCCResult.通讯失败, info_Text.通讯失败, IIf(c(0) = 5, info_Text.遥控不使能, info_Text.遥调不使能))))
+            ElseIf Not ReadWriteData(ModAddr, c(0), c(1), c(2)) Then
+                ShowMsg(Info(info_Text.写入数据失败))
+            End If
         Else
             Monitor()
         End If

@@ -115,15 +115,9 @@ Partial Public Class frmWatch
     ''' Queues one coil write (fn 5) for the communication cycle, after checking that the
     ''' controller allows remote control. Nothing is sent when it does not or the check fails.
     ''' </summary>
+    '遥控使能由通讯周期在发送前检查 (ReadModuleRCC)
     Private Sub SendRemote(ByVal coil As UShort, ByVal value As UShort)
-        Select Case ReadModuleRCC()
-            Case ReadRCCResult.遥控不使能, ReadRCCResult.遥调遥控不使能
-                MsgBox(Info(info_Text.遥控不使能), MsgBoxStyle.Exclamation, Info(info_Text.提示))
-            Case ReadRCCResult.通讯失败
-                MsgBox(Info(info_Text.通讯失败), MsgBoxStyle.Exclamation, Info(info_Text.提示))
-            Case Else
-                ComCmd.RemoteCmd.Enqueue(New UShort() {5, coil, value})
-        End Select
+        ComCmd.RemoteCmd.Enqueue(New UShort() {5, coil, value})
     End Sub
 
     '遥控命令: 自动 200, 手动 201, 合S1 202, 合S2 203, 分闸 204, 复位 205, 开机 206, 停机 207, S1主用 208, S2主用 209
