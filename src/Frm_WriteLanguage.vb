@@ -29,8 +29,6 @@ Public Class Frm_WriteLanguage
     End Sub
 
     Private Sub Frm_WriteLanguage_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        '本页随窗口铺满 (Mono 下 AutoSize 的最大化子窗体会反复布局)
-        AutoSize = False
         '先读字库字符表, 写入时 StrWord 为最新
         ComCmd.ReadUcode = True
     End Sub

@@ -139,16 +139,7 @@ Module Main_Work
         SetProgressBarValue(0)
         '描述中的新字先写入字库
         Config_string_Conversion_A()
-        If ZK.WriteNewChinese Then
-            WriteFlashZK()
-            If WorkNum = 0 Then
-                SetProgressBarValue(-1)
-                ShowMsg(Info(info_Text.写入数据失败))
-                Exit Sub
-            End If
-            WriteUcode()
-            ZK.WriteNewChinese = False
-        End If
+        If Not WriteNewGlyphs() Then Exit Sub
         For i As Integer = 0 To PY_Total - 1
             If CancelFlag = 0 Then
                 SetProgressBarValue(-1)
@@ -179,27 +170,29 @@ Module Main_Work
 
     '写入语言包：新字点阵、字的Ucode、菜单字符串
     Private Sub WriteLanguage()
-        ZK.WritingLang = True
         SetProgressBarValue(0)
-        If ZK.WriteNewChinese Then
-            WriteFlashZK()
-            If WorkNum = 0 Then
-                ComCmd.WriteLangString = False
-                ZK.WritingLang = False
-                SetProgressBarValue(-1)
-                ShowMsg(Info(info_Text.写入数据失败))
-                Exit Sub
-            End If
-            WriteUcode()
-            ZK.WriteNewChinese = False
+        If WriteNewGlyphs() Then
+            WriteFlashString()
+            If WorkNum = 0 Then ShowMsg(Info(info_Text.写入数据失败))
         End If
-        WriteFlashString()
         ComCmd.WriteLangString = False
-        ZK.WritingLang = False
         SetProgressBarValue(-1)
-        If WorkNum = 0 Then ShowMsg(Info(info_Text.写入数据失败))
         WorkNum = WorkMonitor
     End Sub
+
+    '新收的字先写点阵再写 Ucode; 点阵写入失败时报错并返回 False
+    Private Function WriteNewGlyphs() As Boolean
+        If Not ZK.WriteNewChinese Then Return True
+        WriteFlashZK()
+        If WorkNum = 0 Then
+            SetProgressBarValue(-1)
+            ShowMsg(Info(info_Text.写入数据失败))
+            Return False
+        End If
+        WriteUcode()
+        ZK.WriteNewChinese = False
+        Return True
+    End Function
 
     Public Sub UI_MsgboxShow(ByVal str As String)
         MsgBox(str, MsgBoxStyle.Information, Info(info_Text.提示))

@@ -111,11 +111,7 @@ Partial Public Class frmWatch
         btnOff.Visible = show
     End Sub
 
-    ''' <summary>
-    ''' Queues one coil write (fn 5) for the communication cycle, after checking that the
-    ''' controller allows remote control. Nothing is sent when it does not or the check fails.
-    ''' </summary>
-    '遥控使能由通讯周期在发送前检查 (ReadModuleRCC)
+    '线圈写入 (fn 5) 交给通讯周期; 遥控使能由通讯周期在发送前检查 (ReadModuleRCC)
     Private Sub SendRemote(ByVal coil As UShort, ByVal value As UShort)
         ComCmd.RemoteCmd.Enqueue(New UShort() {5, coil, value})
     End Sub
@@ -154,13 +150,7 @@ Partial Public Class frmWatch
             Dim t As String = TryCast(c.Tag, String)
             If t IsNot Nothing AndAlso t.Contains("|") Then
                 Dim s() As String = t.Split("|"c)
-                If Language = _Language.ZH_CHN Then
-                    c.Text = s(0)
-                ElseIf Language = _Language.ZH_TW Then
-                    c.Text = s(1)
-                Else
-                    c.Text = s(2)
-                End If
+                c.Text = Txt3(s(0), s(1), s(2))
             End If
             ApplyLanguage(c)
         Next
