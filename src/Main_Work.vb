@@ -109,8 +109,11 @@ Module Main_Work
     Private Sub ReadConfig()
         CancelFlag = 1
         SetProgressBarValue(0)
-        If ReadWords(ConfigAddr, PY_Total, IndataConfig, True) Then
-            IndataConfig.CopyTo(ModConfig, 0)
+        '读到的配置在全部读完后才替换 IndataConfig, 取消或失败时保持原样
+        Dim buf(PY_Total - 1) As UShort
+        If ReadWords(ConfigAddr, PY_Total, buf, True) Then
+            buf.CopyTo(IndataConfig, 0)
+            buf.CopyTo(ModConfig, 0)
             Config_string_Conversion_B()
             ReadValueFlag = True
             If Set_fr_Form IsNot Nothing Then Set_fr_Form()
@@ -201,7 +204,11 @@ Module Main_Work
     Public Sub UI_ProgressBarShow(ByVal value As Integer)
         Frm_MDI.ToolStripProgressBar1.Visible = value >= 0
         Frm_MDI.BtnCancel.Visible = value >= 0
-        If value >= 0 Then Frm_MDI.ToolStripProgressBar1.Value = Math.Min(value, 100)
+        If value >= 0 Then
+            Frm_MDI.ToolStripProgressBar1.Value = Math.Min(value, 100)
+            '取消按钮显示在状态栏的进度条右边
+            Frm_MDI.BtnCancel.Location = New Point(Frm_MDI.ToolStripProgressBar1.Bounds.Right + 4, Frm_MDI.StatusStrip.Bottom - Frm_MDI.BtnCancel.Height)
+        End If
     End Sub
 
     ''' <summary>Shows the current page again, so it reads (ReadValueFlag) or writes its controls.</summary>

@@ -97,6 +97,35 @@ Public Class LinkTests
     End Sub
 
     <Fact>
+    Public Sub CancelButtonBesideProgress_StopsReadAndKeepsConfiguration()
+        OnUi(Sub()
+                 d.Connect()
+                 Dim f As FrmMain = MainForm()
+                 IndataConfig(0) = ModConfig(0) Xor 1US
+                 Dim before() As UShort = CType(IndataConfig.Clone(), UShort())
+                 Dim show As De_ProgressBarShow = Main_Work.ProgressBarShow
+                 Dim onScreen As Boolean = False
+                 Main_Work.ProgressBarShow = Sub(v)
+                                                 show(v)
+                                                 If v > 0 And CancelFlag = 1 Then
+                                                     onScreen = f.ClientRectangle.Contains(f.BtnCancel.Bounds) And f.BtnCancel.Visible
+                                                     f.BtnCancel.PerformClick()
+                                                 End If
+                                             End Sub
+                 Try
+                     ComCmd.RConfig = True
+                     Main_Work.Main_Cycle()
+                 Finally
+                     Main_Work.ProgressBarShow = show
+                 End Try
+                 Assert.True(onScreen)
+                 Assert.Equal(Info(info_Text.操作已取消), Msgs.Last())
+                 Assert.Equal(before, IndataConfig)
+                 Assert.False(f.BtnCancel.Visible)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub WriteConfiguration_LandsWordsAndStartupPicture()
         OnUi(Sub()
                  d.Connect()
