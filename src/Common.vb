@@ -1055,6 +1055,7 @@ NC17:
         Catch ex As Exception
             Com.DropDownWidth = dropWidth
         End Try
+        dropGraph.Dispose()
 
     End Sub
 
@@ -1181,6 +1182,7 @@ NC17:
 
         TotalDL = ByteLen
         DLLentgh = ByteLen
+        On Error GoTo NC17
 
         Com_Hold = True
         Do

@@ -94,7 +94,8 @@ Partial Public Class FrmMain
                     fr = frmAdjust
                     GoTo bbb
                 Case Else
-
+                    '没有对应页面的节点: 不显示已关闭的页面
+                    Exit Sub
             End Select
 bbb:
 
@@ -365,6 +366,7 @@ bbb:
                     ComCmd.ReadUcode = True
 
                 Case Else
+                    ComboBox1.Tag = False
                     Exit Sub
 
             End Select
@@ -420,6 +422,7 @@ bbb:
                 ComCmd.WConfig = True
                 If WorkNum <> 3 Then WorkNum = 3
             End If
+            PicMsgBox.Dispose()
         Else
             If MsgBox(Info(info_Text.确认将配置写入模块_非专业人员请勿操作), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Info(info_Text.警告)) = MsgBoxResult.Ok Then
                 ReadValueFlag = False
@@ -491,11 +494,13 @@ bbb:
 
             End If
         Catch ex As Exception
-            ' An exception resets the path display without a message.
+            ' An exception resets the path display, as a failed save does.
             ToolStripTextBox4.Text = ""
             ToolStripLabel4.Visible = False
             ToolStripTextBox4.Visible = False
+            MsgBox(Info(info_Text.文件保存失败), MsgBoxStyle.Exclamation, Info(info_Text.警告))
         End Try
+        sfd.Dispose()
     End Sub
     Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         SaveToolStripButton_Click(sender, e)

@@ -439,9 +439,9 @@ Partial Public Class FrmMain
                 tempInterval = 0
             End If
 
-            times = tempInterval
+            ' The model is read when the countdown has run out, or at once after an error (-1).
             debugPrint("主程序读取型号", False)
-            If (Not (ReadMoudleInfo())) Then
+            If (times <= 0) AndAlso (Not (ReadMoudleInfo())) Then
                 ' A failed model read restarts the work sequence from step 0 in test-connect mode
                 ' before the rate is changed.
                 WorkNum = 0

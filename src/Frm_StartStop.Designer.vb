@@ -202,7 +202,7 @@ Partial Class Frm_StartStop
         Me.CheckBox36.Name = "CheckBox36"
         Me.CheckBox36.Size = New System.Drawing.Size(54, 16)
         Me.CheckBox36.TabIndex = 30
-        Me.CheckBox36.Text = "Jan. "
+        Me.CheckBox36.Text = "Jun. "
         Me.CheckBox36.UseVisualStyleBackColor = True
         '
         'CheckBox37
@@ -533,7 +533,7 @@ Partial Class Frm_StartStop
         Me.CheckBox8.Name = "CheckBox8"
         Me.CheckBox8.Size = New System.Drawing.Size(54, 16)
         Me.CheckBox8.TabIndex = 30
-        Me.CheckBox8.Text = "Jan. "
+        Me.CheckBox8.Text = "Jun. "
         Me.CheckBox8.UseVisualStyleBackColor = True
         '
         'CheckBox9

@@ -1,4 +1,6 @@
 Public Class Frm_StartStop
+    '读入配置时为 True: 月份框按存的值设置, 不补回最后一个月
+    Private Reading As Boolean
     Private Sub Frm_StartStop_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.EnabledChanged
 
        
@@ -145,6 +147,7 @@ Public Class Frm_StartStop
     Private Sub ReadValue()
         ' Any stored value outside a list's range throws. The Catch then skips every assignment
         ' after the failing one, so those controls keep their previous values.
+        Reading = True
         Try
             Dim Temp As Integer = 0
 
@@ -212,6 +215,7 @@ Public Class Frm_StartStop
             ' error state behind for callers.
             MsgBox(Me.Text & " - ReadValue() Error!", MsgBoxStyle.Information, "提示")
         End Try
+        Reading = False
 
     End Sub
 
@@ -521,9 +525,8 @@ Public Class Frm_StartStop
 
         CheckBox = CType(sender, System.Windows.Forms.CheckBox)
         ' Unchecking the last checked month is undone, so this handler never leaves the set empty.
-        ' A mask of 0 loaded into boxes that are already unchecked fires no event, so that set
-        ' stays empty.
-        If Not CheckBox.Checked And (Not (Me.CheckBox3.Checked Or Me.CheckBox4.Checked Or Me.CheckBox5.Checked Or Me.CheckBox6.Checked Or Me.CheckBox7.Checked Or Me.CheckBox8.Checked Or Me.CheckBox9.Checked Or Me.CheckBox10.Checked Or Me.CheckBox11.Checked Or Me.CheckBox12.Checked Or Me.CheckBox13.Checked Or Me.CheckBox14.Checked)) Then CheckBox.Checked = True
+        ' ReadValue sets the boxes as stored, so a stored mask of 0 leaves the set empty.
+        If Not Reading And Not CheckBox.Checked And (Not (Me.CheckBox3.Checked Or Me.CheckBox4.Checked Or Me.CheckBox5.Checked Or Me.CheckBox6.Checked Or Me.CheckBox7.Checked Or Me.CheckBox8.Checked Or Me.CheckBox9.Checked Or Me.CheckBox10.Checked Or Me.CheckBox11.Checked Or Me.CheckBox12.Checked Or Me.CheckBox13.Checked Or Me.CheckBox14.Checked)) Then CheckBox.Checked = True
 
         If Me.CheckBox3.Checked Then Temp = Temp Or &H1L
         If Me.CheckBox4.Checked Then Temp = Temp Or &H2L
@@ -547,7 +550,7 @@ Public Class Frm_StartStop
         Dim Temp As Integer = 0
 
         CheckBox = CType(sender, System.Windows.Forms.CheckBox)
-        If Not CheckBox.Checked And (Not (Me.CheckBox31.Checked Or Me.CheckBox32.Checked Or Me.CheckBox33.Checked Or Me.CheckBox34.Checked Or Me.CheckBox35.Checked Or Me.CheckBox36.Checked Or Me.CheckBox37.Checked Or Me.CheckBox38.Checked Or Me.CheckBox39.Checked Or Me.CheckBox40.Checked Or Me.CheckBox41.Checked Or Me.CheckBox42.Checked)) Then CheckBox.Checked = True
+        If Not Reading And Not CheckBox.Checked And (Not (Me.CheckBox31.Checked Or Me.CheckBox32.Checked Or Me.CheckBox33.Checked Or Me.CheckBox34.Checked Or Me.CheckBox35.Checked Or Me.CheckBox36.Checked Or Me.CheckBox37.Checked Or Me.CheckBox38.Checked Or Me.CheckBox39.Checked Or Me.CheckBox40.Checked Or Me.CheckBox41.Checked Or Me.CheckBox42.Checked)) Then CheckBox.Checked = True
 
         If Me.CheckBox31.Checked Then Temp = Temp Or &H1L
         If Me.CheckBox32.Checked Then Temp = Temp Or &H2L

@@ -108,10 +108,9 @@ Module Mod_RWWord
             '写入
             System.Threading.Thread.Sleep(100)
 
-            ' New glyphs are appended after those already counted. With 100 fixed and 5 custom
-            ' characters the write starts at &H80C0000 + 105 * 24 = &H80C09D8. The length is in
-            ' bytes, two hex characters each.
-            If ReadWriteZiKu(0, 10, ZK.ChinesePoint_Addr + (ZK.ZK_Num_FixedHZ + ZK.ZK_Num_CustomHZ) * 24, Len(ZK.ByteNum) / 2, ZK.ByteNum) = False Then
+            ' The full set is written from the first glyph, so character p of StrWord lands at
+            ' &H80C0000 + (p - 1) * 24. The length is in bytes, two hex characters each.
+            If ReadWriteZiKu(0, 10, ZK.ChinesePoint_Addr, Len(ZK.ByteNum) / 2, ZK.ByteNum) = False Then
                 WorkNum = 0
                 Exit Sub
             End If
@@ -157,8 +156,9 @@ Module Mod_RWWord
             '写入
             System.Threading.Thread.Sleep(100)
 
-            ' Only characters past StrDefaultNum were collected above, but they go to the same
-            ' offset as in the full rewrite.
+            ' Only characters past StrDefaultNum were collected above, so they go after the glyphs
+            ' already counted: with 100 fixed and 5 custom characters the write starts at
+            ' &H80C0000 + 105 * 24 = &H80C09D8.
             If ReadWriteZiKu(0, 10, ZK.ChinesePoint_Addr + (ZK.ZK_Num_FixedHZ + ZK.ZK_Num_CustomHZ) * 24, Len(ZK.ByteNum) / 2, ZK.ByteNum) = False Then
                 WorkNum = 0
                 Exit Sub
@@ -446,7 +446,7 @@ Module Mod_RWWord
             If fir > 22 Then           '无论半角和全角字符，每个都按一个字符计算，最多计算22个字符
                 ' Starting at 11 characters suffices, since 11 characters of at most two bytes
                 ' cannot pass 22 bytes. If the next character jumps the count from 21 to 23 bytes,
-                ' the text is cut to 21 bytes.
+                ' the text is cut to 21 bytes and a space fills the 22nd.
                 For bAddr = 11 To 22
 
                     fir = System.Text.Encoding.Default.GetBytes(Microsoft.VisualBasic.Left(DataGridstr, bAddr)).Length
@@ -455,7 +455,7 @@ Module Mod_RWWord
                         Exit For
                     ElseIf fir > 22 Then
 
-                        DataGridstr = Microsoft.VisualBasic.Left(DataGridstr, bAddr - 1)
+                        DataGridstr = Microsoft.VisualBasic.Left(DataGridstr, bAddr - 1) & " "
                         Exit For
                     End If
 
@@ -613,6 +613,9 @@ Module Mod_RWWord
             ' (251 - 250) * 256 + 43 + 1 = 300, the 300th character of StrWord, and the loop then
             ' skips the second byte.
             If (c(i) >= 250) Then
+                ' A glyph index started in the last byte lost its second byte to the 20-byte
+                ' limit, so the text ends before it.
+                If i = 19 Then Exit For
                 j = (c(i) - 250) * 256 + c(i + 1) + 1
                 If j <= Len(ZK.StrWord) Then
                     s = s + Mid(ZK.StrWord, j, 1)
@@ -656,6 +659,7 @@ Module Mod_RWWord
         iRepeats = 0
         Num = 0
         ByteLen_A = ByteLen
+        On Error GoTo ExitZiKu
 
         Com_Hold = True
         Do

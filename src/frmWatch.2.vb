@@ -393,6 +393,7 @@ Partial Public Class frmWatch
       End If
     Else
       Label57.Text = GetStr(UseStr.警告报警) & "(0)"  '添加集合计数
+      Label57.BackColor = Color.White
     End If
 
     ' 故障报警
@@ -439,6 +440,7 @@ Partial Public Class frmWatch
       End If
     Else
       Label10.Text = GetStr(UseStr.故障报警) & "(0)"  '添加集合计数
+      Label10.BackColor = Color.White
     End If
     '---------------------------------------------------------------------------------------------------------------
     If ModConfig(7) = 3 Then

@@ -15,6 +15,9 @@ Public Class LanguageTests
                  string_Conversion_A("A电流B", 239)
                  Assert.Equal("电压流", ZK.StrWord)
                  Assert.Equal("A电流B", string_Conversion_B(239))
+                 '第 20 字节起的汉字放不下, 读回时略去
+                 string_Conversion_A(New String("A"c, 19) & "电", 239)
+                 Assert.Equal(New String("A"c, 19), string_Conversion_B(239))
                  ZK.WriteNewChinese = False
              End Sub)
     End Sub
@@ -24,7 +27,8 @@ Public Class LanguageTests
         ZK.MenuString = "" : ZK.StrWord = "电"
         WriteZiKu("A电")
         WriteZiKu(New String("x"c, 25))
-        Assert.Equal("41FA00" & String.Concat(Enumerable.Repeat("20", 19)) & String.Concat(Enumerable.Repeat("78", 22)), ZK.MenuString)
+        WriteZiKu(New String("x"c, 21) & "电")
+        Assert.Equal("41FA00" & String.Concat(Enumerable.Repeat("20", 19)) & String.Concat(Enumerable.Repeat("78", 43)) & "20", ZK.MenuString)
     End Sub
 
     <Fact>
@@ -50,6 +54,10 @@ Public Class LanguageTests
                  Assert.True(ReadWriteZiKu(0, 9, ZK.StringPosition_Addr, 1))
                  Assert.True(ReadWriteZiKu(0, 10, ZK.StringPosition_Addr, ZK.MenuString.Length \ 2, ZK.MenuString))
                  Assert.True(d.HasLine("flash 080CB000 " & ZK.MenuString.Length \ 2 & " " & ZK.MenuString))
+                 '全部重写: 点阵从第一个字起写, 与字符序号一致
+                 ZK.StrWord = ChrW(&H2103) & ChrW(&H2109)
+                 WriteFlashZK(True)
+                 Assert.True(d.HasLine("flash 080C0000 48 " & GetZiku(&H2103) & GetZiku(&H2109)))
              End Sub)
     End Sub
 End Class

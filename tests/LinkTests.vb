@@ -82,6 +82,32 @@ Public Class LinkTests
     End Sub
 
     <Fact>
+    Public Sub SerialPortClosed_FlashAndPictureWritesFail_AndReleaseTheLink()
+        OnUi(Sub()
+                 MainForm()
+                 USB_Com = False : TCP_IP = False : Com_Err = False
+                 Assert.False(ReadWriteZiKu(0, 9, ZK.ChinesePoint_Addr, 0))
+                 Assert.False(Com_Hold)
+                 Assert.False(ReadWritePic(ModAddr, 9, ZK.Pic_Addr, 0))
+                 Assert.False(Com_Hold)
+                 Assert.True(ComData_Err)
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ReadWithAnotherModelConnected_IsRefused_AndModelBoxStillAnswers()
+        OnUi(Sub()
+                 Dim f As FrmMain = MainForm()
+                 f.NewContr(Enum_ContrName.HAT9420LT, "HAT9420LT", False)
+                 ContrMonitorName = "Unknown(9410)" : ComCmd.RConfig = False
+                 f.ReadToolStripButton.PerformClick()
+                 ContrMonitorName = ContrConfigName
+                 Assert.False(ComCmd.RConfig)
+                 Assert.False(CBool(f.ComboBox1.Tag))
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ReadConfiguration_FillsTableDescriptionsAndOpenPage()
         OnUi(Sub()
                  d.Connect()

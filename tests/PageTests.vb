@@ -38,6 +38,11 @@ Public Class PageTests
                  p.ComboBox3.SelectedIndex = 9 : p.ComboBox8.SelectedIndex = 0
                  ReadValueFlag = False : UI_Set_fr_From()
                  Assert.Equal(New UShort() {4, &H801, 10, 1}, {IndataConfig(101), IndataConfig(108), IndataConfig(96), IndataConfig(111)})
+                 '只选一个月时重新读入另一个月: 只留下存的那个月 (读入一次; Mono 显示页面时读两次)
+                 Dim read As Action = Sub() GetType(Frm_StartStop).GetMethod("ReadValue", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, Nothing)
+                 IndataConfig(101) = 1 : IndataConfig(108) = 1 : read()
+                 IndataConfig(101) = 2 : IndataConfig(108) = 2 : read()
+                 Assert.Equal({False, True, False, True}, {p.CheckBox3.Checked, p.CheckBox4.Checked, p.CheckBox31.Checked, p.CheckBox32.Checked})
              End Sub)
     End Sub
 
