@@ -1,4 +1,4 @@
-''' <summary>J6 new, J7/J8 save and open, J9 language: through FrmMain and Common as the menus run them.</summary>
+''' <summary>New configuration, save and open, language menus: through FrmMain and Common as the menus run them.</summary>
 Public Class FileTests
     Private Shared Sub NewConfig()
         MainForm().NewContr(Enum_ContrName.HAT9420LT, "HAT9420LT", False)

@@ -1,4 +1,4 @@
-''' <summary>J16 and the descriptions: character encoding rules, and a language pack written to the stand-in.</summary>
+''' <summary>Language pack and descriptions: character encoding rules, and a language pack written to the stand-in.</summary>
 Public Class LanguageTests
     Implements IClassFixture(Of Device)
     Private ReadOnly d As Device

@@ -1,4 +1,4 @@
-''' <summary>J2-J5 against the controller stand-in: module info, single words, chunked reads, CRC check, read and write of the configuration.</summary>
+''' <summary>Connect, read and write against the controller stand-in: module info, single words, chunked reads, CRC check, read and write of the configuration.</summary>
 Public Class LinkTests
     Implements IClassFixture(Of Device)
     Private ReadOnly d As Device

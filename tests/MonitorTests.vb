@@ -1,4 +1,4 @@
-''' <summary>J13-J15 against the controller stand-in: remote commands from the watch page, the event log, the clock.</summary>
+''' <summary>Remote control, history and calibration against the controller stand-in: remote commands from the watch page, the event log, the clock.</summary>
 Public Class MonitorTests
     Implements IClassFixture(Of Device)
     Private ReadOnly d As Device

@@ -1,4 +1,4 @@
-''' <summary>J10 configuration pages, J11 scheduler page, and the watch page's PF timer rule.</summary>
+''' <summary>Configuration pages, the scheduler page and the watch page's PF timer rule.</summary>
 Public Class PageTests
     <Fact>
     Public Sub ConfigPage_WritesEditedWord_AndShowsStoredWordAfterReload()

@@ -1,4 +1,4 @@
-''' <summary>Rules the jobs rest on: CRC, bit tests, value and time formats, reverse-logic output LEDs.</summary>
+''' <summary>Rules the program rests on: CRC, bit tests, value and time formats, reverse-logic output LEDs.</summary>
 Public Class RuleTests
     <Fact>
     Public Sub Crc_OfKnownFrame()
