@@ -568,11 +568,11 @@ ErrCom:
                                   Optional ByVal BarValueEnd As Integer = 100) As Boolean
         debugPrint("#############800" & COM.BaudRate, False)
         Dim BarValue As Integer
-        Dim Cmd() As Byte, PackLen As UInt16, SendLen As UInt16, NC17LenMax As UInt16
+        Dim Cmd() As Byte, PackLen As UInt16, SendLen As UInt16, PackLenMax As UInt16
         Dim r As UInt16, T As UInt16, Rdt As UInt16
         Dim Adda As Boolean, RDFrame As Boolean, TryNum As Int16
         Dim ValIndex As Byte
-        Dim DLLentgh As UInt16
+        Dim TotalDL As UInt16
         Dim ts As Int64
         debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & " " & _
                    "ReadWriteData" & "功能码" & FunNum & "起始地址" & vbTab & StartAddr & "长度" & DataLeng, False)
@@ -580,10 +580,10 @@ ErrCom:
         SendLen = 0
         ValIndex = 3
 
-        DLLentgh = DataLeng
-        On Error GoTo NC17
+        TotalDL = DataLeng
+        On Error GoTo ExitTransfer
 
-        ' Com_Hold stays True for the whole exchange and is cleared only at NC17.
+        ' Com_Hold stays True for the whole exchange and is cleared only at ExitTransfer.
         Com_Hold = True
         ' After a failed module-info read, TestConnect allows a single attempt, so an unreachable
         ' controller costs one timeout instead of three.
@@ -596,18 +596,18 @@ ErrCom:
             ' USB chunks hold at most 93 registers and serial/TCP chunks 120. Over USB the address
             ' byte is replaced by a rolling code from 1 to 255 that changes with every chunk.
             If USB_Com Then
-                NC17LenMax = 93
+                PackLenMax = 93
                 If YzCode = 255 Then YzCode = 0
                 YzCode = YzCode + 1
                 Addr = YzCode
             Else
-                NC17LenMax = 120
+                PackLenMax = 120
             End If
 
-            ' Only function 3 is capped at NC17LenMax. For example, 250 registers over serial go
+            ' Only function 3 is capped at PackLenMax. For example, 250 registers over serial go
             ' out as 120, 120 and 10 registers at StartAddr, +120 and +240.
-            If DataLeng > NC17LenMax And FunNum = 3 Then
-                PackLen = NC17LenMax
+            If DataLeng > PackLenMax And FunNum = 3 Then
+                PackLen = PackLenMax
             Else
                 PackLen = DataLeng
             End If
@@ -624,8 +624,8 @@ ErrCom:
             Else
                 If BarValueStart >= 0 And BarValueEnd <= 100 Then
                     ' Progress is linear in the registers already read. With start 0, end 100, Rdt
-                    ' 120 and DLLentgh 250, the bar shows 48.
-                    BarValue = ((BarValueEnd - BarValueStart) * Rdt) / DLLentgh + BarValueStart
+                    ' 120 and TotalDL 250, the bar shows 48.
+                    BarValue = ((BarValueEnd - BarValueStart) * Rdt) / TotalDL + BarValueStart
                     SetProgressBarValue(BarValue)
                 End If
             End If
@@ -634,10 +634,10 @@ ErrCom:
                     debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "@@@@@@@@@@@@@@@@@@@@@@@@@@@ReadWriteData的ReTryNum值是" & TryNum, False)
                 End If
                 RDFrame = False
-                If Com_Err Then GoTo NC17
+                If Com_Err Then GoTo ExitTransfer
                 If Not USB_Com And TCP_IP Then
                     If TCPClient IsNot Nothing Then
-                        If TCPClient.Connected = False Then GoTo NC17
+                        If TCPClient.Connected = False Then GoTo ExitTransfer
                     End If
                 End If
                 ' Expected reply length: address, function, byte count, data, then 2 CRC bytes.
@@ -691,7 +691,7 @@ ErrCom:
                 If USB_Com Then
                     If WriteReport(Cmd) = 0 Then
                         debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteDataUSB发送数据失败", False)
-                        GoTo NC17
+                        GoTo ExitTransfer
                     End If
                 ElseIf TCP_IP = False Then
                     debugPrint("发送波特率" & COM.BaudRate, False)
@@ -704,7 +704,7 @@ ErrCom:
                     COM.Write(Cmd, 0, 6 + 2)
                 Else
                     If TCPClient Is Nothing Then
-                        GoTo NC17
+                        GoTo ExitTransfer
                     End If
                     debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteData" & vbTab & "TCP_IP发送数据" & vbTab & "起始地址：" & StartAddr + Rdt & "功能码：" & FunNum & "数据长度：" & PackLen, False)
                     ' TCP waits up to 5 s for ReadSuccess. A timeout uses up one try and resends
@@ -725,7 +725,7 @@ ErrCom:
                     If Tmr_Rxd_Flag Then
                         TryNum = TryNum - 1
                         If TryNum <= 0 Then
-                            GoTo NC17
+                            GoTo ExitTransfer
                         Else
                             Continue Do
                         End If
@@ -765,7 +765,7 @@ ErrCom:
                         TryNum = TryNum - 1
                         debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "数据失败Com口没有回数据", False)
                         If TryNum <= 0 Then
-                            GoTo NC17
+                            GoTo ExitTransfer
                         Else
                             Continue Do
                         End If
@@ -817,21 +817,21 @@ ErrCom:
                 End If
                 If RDFrame Then Exit Do
                 TryNum = TryNum - 1
-                If TryNum <= 0 Then GoTo NC17
+                If TryNum <= 0 Then GoTo ExitTransfer
 
             Loop
 
             ' ByteNum is reset so the next chunk's reply length is recomputed from its own
             ' PackLen.
-            If DataLeng > NC17LenMax And (FunNum <> 1) And FunNum <> 5 And FunNum <> 6 Then
-                Rdt = Rdt + NC17LenMax
-                DataLeng = DataLeng - NC17LenMax
+            If DataLeng > PackLenMax And (FunNum <> 1) And FunNum <> 5 And FunNum <> 6 Then
+                Rdt = Rdt + PackLenMax
+                DataLeng = DataLeng - PackLenMax
                 ByteNum = 0
             Else
                 Exit Do
             End If
         Loop
-NC17:
+ExitTransfer:
         If Not RDFrame Then
             ComData_Err = True
         Else
@@ -1163,11 +1163,10 @@ NC17:
 
         debugPrint("#######开机界面操作", False)
         Dim BarValue As UInt16
-        Dim Cmd() As Byte, PackLen As UInt16, SendLen As UInt16, NC17LenMax As UInt16
+        Dim Cmd() As Byte, PackLen As UInt16, SendLen As UInt16, PackLenMax As UInt16
         Dim Je As UInt16, r As UInt16, T As UInt16, Rdt As UInt16
         Dim Adda As Boolean, RDFrame As Boolean, TryNum As Byte
         Dim ValIndex As Byte
-        Dim DLLentgh As UInt16
         Dim ts As Int64
         Dim BarValue2 As Integer, TotalDL As Integer
         debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & _
@@ -1181,38 +1180,37 @@ NC17:
         ValIndex = 3
 
         TotalDL = ByteLen
-        DLLentgh = ByteLen
-        On Error GoTo NC17
+        On Error GoTo ExitTransfer
 
         Com_Hold = True
         Do
             If ComCmd.WritePicture Then
-                NC17LenMax = 120 * 2
+                PackLenMax = 120 * 2
             Else
-                NC17LenMax = 120 * 2 '点阵屏幕一行5字节，24行对应120字节，若分两次发240字节
+                PackLenMax = 120 * 2 '点阵屏幕一行5字节，24行对应120字节，若分两次发240字节
             End If
             If USB_Com Then
-                NC17LenMax = 52
+                PackLenMax = 52
                 ' Over USB the address byte is 0 and YzCode is reset to 0.
                 Addr = 0
                 YzCode = 0
             End If
-            If ByteLen > NC17LenMax Then
-                PackLen = NC17LenMax
+            If ByteLen > PackLenMax Then
+                PackLen = PackLenMax
             Else
                 PackLen = ByteLen
             End If
 
             If BarValueStart >= 0 And BarValueEnd <= 100 Then
-                BarValue = ((BarValueEnd - BarValueStart) * Rdt) / DLLentgh + BarValueStart
+                BarValue = ((BarValueEnd - BarValueStart) * Rdt) / TotalDL + BarValueStart
                 SetProgressBarValue(BarValue)
             End If
             Do
                 ComCmd.WritePicture = False
-                If Com_Err Then GoTo NC17
+                If Com_Err Then GoTo ExitTransfer
                 If Not USB_Com And TCP_IP Then
                     If TCPClient IsNot Nothing Then
-                        If TCPClient.Connected = False Then GoTo NC17
+                        If TCPClient.Connected = False Then GoTo ExitTransfer
                     End If
                 End If
                 ' The function 9 frame is address, function, 4 address bytes, 2 length bytes and
@@ -1257,7 +1255,7 @@ NC17:
 
                 If USB_Com Then
                     If WriteReport(Cmd) = 0 Then
-                        GoTo NC17
+                        GoTo ExitTransfer
                     End If
                 ElseIf TCP_IP = False Then
                     debugPrint("发送波特率" & COM.BaudRate, False)
@@ -1268,7 +1266,7 @@ NC17:
                     COM.Write(Cmd, 0, Cmd.Length)
                 Else
                     If TCPClient Is Nothing Then
-                        GoTo NC17
+                        GoTo ExitTransfer
                     End If
                     ' Over TCP, each send waits 100 ms first, and a function 10 write does not
                     ' wait for a reply.
@@ -1291,7 +1289,7 @@ NC17:
                         If Tmr_Rxd_Flag Then
                             TryNum = TryNum - 1
                             If TryNum <= 0 Then
-                                GoTo NC17
+                                GoTo ExitTransfer
                             Else
                                 Continue Do
                             End If
@@ -1355,7 +1353,7 @@ NC17:
                     Else
                         TryNum = TryNum - 1
                         If TryNum <= 0 Then
-                            GoTo NC17
+                            GoTo ExitTransfer
                         Else
                             Continue Do
                         End If
@@ -1379,16 +1377,16 @@ NC17:
                     Else
                         TryNum = TryNum - 1
                         If TryNum <= 0 Then
-                            GoTo NC17
+                            GoTo ExitTransfer
                         Else : Continue Do
                         End If
                     End If
                 End If
 
             Loop
-            If ByteLen > NC17LenMax Then
-                Rdt = Rdt + NC17LenMax
-                ByteLen = ByteLen - NC17LenMax
+            If ByteLen > PackLenMax Then
+                Rdt = Rdt + PackLenMax
+                ByteLen = ByteLen - PackLenMax
 
             Else
                 Exit Do
@@ -1396,7 +1394,7 @@ NC17:
             End If
 
         Loop
-NC17:
+ExitTransfer:
         If Not RDFrame Then
             ComData_Err = True
         Else

@@ -15,89 +15,89 @@ Partial Public Class FrmMain
             Select Case e.Node.Name
                 Case "模块配置", "交流设置", "交流设置选项"
                     fr = Frm_GenAC_Option
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "交流设置延时"
                     fr = Frm_Delay
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "交流设置电压"
                     fr = Frm_ACVolt
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "交流设置频率"
                     fr = Frm_GenAC_Frequency
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "开关设置", "开关"
                     fr = Frm_ATS
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "同步"
                     fr = Frm_Sync
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "发电机组设置"
                     fr = Frm_Gen
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "定时开停机设置"
                     fr = Frm_StartStop
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "负载设置"
                     fr = Frm_Load
-                    GoTo bbb
+                    GoTo ShowPage
                 ' The three combined-output nodes share one form. Its Tag ("1-2", "3-4" or "5-6")
                 ' is set before Show and is the only thing telling the three apart.
                 Case "自定义组合输出1-2"
                     fr = Frm_Out_Relay_Com
                     Frm_Out_Relay_Com.Tag = "1-2"
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "自定义组合输出3-4"
                     fr = Frm_Out_Relay_Com
                     Frm_Out_Relay_Com.Tag = "3-4"
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "自定义组合输出5-6"
                     fr = Frm_Out_Relay_Com
                     Frm_Out_Relay_Com.Tag = "5-6"
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "输入口"
                     fr = Frm_Input
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "输出口", "输出口设置"
                     fr = Frm_Output
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "模块设置"
                     fr = Frm_Module
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "网络设置"
                     fr = Frm_Network
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "模块监控", "实时监控"
                     fr = frmWatch
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "历史记录"
                     fr = Frm_Event
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "数据分析"
                     fr = Frm_DataAnalysis
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "电力监控1"
                     fr = Frm_Power
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "电力监控2"
                     fr = Frm_Power_2
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "谐波分析"
                     fr = Frm_THD
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "模块校准", "日期/时间及累计数据"
                     fr = Frm_DateTime_1
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "通讯设置"
                     fr = Frm_Communication
-                    GoTo bbb
+                    GoTo ShowPage
                 Case "数据校准"
                     fr = frmAdjust
-                    GoTo bbb
+                    GoTo ShowPage
                 Case Else
                     '没有对应页面的节点: 不显示已关闭的页面
                     Exit Sub
             End Select
-bbb:
+ShowPage:
 
 
             fr.Text = e.Node.Text
