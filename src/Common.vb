@@ -249,15 +249,15 @@ Module Common
             ' Section offsets and counts are inclusive: 0..34, 35..71, 72..92, 93..115, 116..146,
             ' 147..178, 179..202, 203..258, 259..292. IndataConfig needs at least 293 entries.
             ' LoadConfigs must use the same list.
-            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_ACVolt), 0, 34)
-            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_ATS), 35, 36)
-            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Gens), 72, 20)
-            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Timer), 93, 22)
-            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Load), 116, 30)
-            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Input), 147, 31)
-            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Output), 179, 23)
-            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Module), 203, 55)
-            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Net), 259, 33)
+            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_ACVolt), PY_ACVolt, 34)
+            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_ATS), PY_ATS, 36)
+            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Gens), PY_Gens, 20)
+            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Timer), PY_Timer, 22)
+            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Load), PY_Load, 30)
+            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Input), PY_Input, 31)
+            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Output), PY_Output, 23)
+            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Module), PY_Module, 55)
+            WriteConfig(writer, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Net), PY_Net, 33)
             writer.WriteEndElement()
             writer.WriteStartElement("ConfigNames")
             writer.WriteElementString("Description1", Config_string.控制器描述1)
@@ -355,15 +355,15 @@ Module Common
 
             ' Sections are written into IndataConfig one by one. If a later section fails, the
             ' earlier ones are already changed when the error message shows.
-            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_ACVolt), 0, 34)
-            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_ATS), 35, 36)
-            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Gens), 72, 20)
-            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Timer), 93, 22)
-            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Load), 116, 30)
-            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Input), 147, 31)
-            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Output), 179, 23)
-            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Module), 203, 55)
-            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Net), 259, 33)
+            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_ACVolt), PY_ACVolt, 34)
+            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_ATS), PY_ATS, 36)
+            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Gens), PY_Gens, 20)
+            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Timer), PY_Timer, 22)
+            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Load), PY_Load, 30)
+            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Input), PY_Input, 31)
+            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Output), PY_Output, 23)
+            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Module), PY_Module, 55)
+            RConfig(xmlDoc, [Enum].GetName(GetType(BigConfig), BigConfig.Config_Net), PY_Net, 33)
             '加载文本
             Try
                 xn = xmlDoc.SelectSingleNode("//Description1")
@@ -1423,7 +1423,7 @@ ExitTransfer:
             Next
         Next
 
-        If Not ReadWritePic(ModAddr, 9, &H80D2000UL, 0, , , 100) Then Return False
+        If Not ReadWritePic(ModAddr, 9, ZK.Pic_Addr, 0, , , 100) Then Return False
         ' Tmr_Rxd gives a 100 ms pause while DoEvents keeps the UI responsive.
         Tmr_Rxd_Flag = False
         Tmr_Rxd.Interval = 100
@@ -1433,7 +1433,7 @@ ExitTransfer:
         Loop
         Tmr_Rxd.Enabled = False
 
-        If Not ReadWritePic(ModAddr, 9, &H80D2000UL, 1, , , 100) Then Return False
+        If Not ReadWritePic(ModAddr, 9, ZK.Pic_Addr, 1, , , 100) Then Return False
         Tmr_Rxd_Flag = False
         Tmr_Rxd.Interval = 100
         Tmr_Rxd.Enabled = True
@@ -1442,7 +1442,7 @@ ExitTransfer:
         Loop
         Tmr_Rxd.Enabled = False
 
-        If Not ReadWritePic(ModAddr, 10, &H80D2000UL, Len(str) / 2, str, , 100) Then Return False
+        If Not ReadWritePic(ModAddr, 10, ZK.Pic_Addr, Len(str) / 2, str, , 100) Then Return False
         Tmr_Rxd_Flag = False
         Tmr_Rxd.Interval = 100
         Tmr_Rxd.Enabled = True
@@ -1450,7 +1450,7 @@ ExitTransfer:
             Application.DoEvents()
         Loop
         Tmr_Rxd.Enabled = False
-        If Not ReadWritePic(ModAddr, 9, &H80D2000UL, 2, , , 100) Then Return False
+        If Not ReadWritePic(ModAddr, 9, ZK.Pic_Addr, 2, , , 100) Then Return False
         SetProgressBarValue(-1)
         Return True
     End Function
