@@ -39,10 +39,6 @@ Module Common
     ''' <remarks></remarks>
     Public Sub SysInit()
 
-        Dim ProcessName As String = Process.GetCurrentProcess.ProcessName
-        Dim ProcessCount As Integer = System.Diagnostics.Process.GetProcessesByName(ProcessName).Length
-        ProcessName = Nothing
-        ProcessCount = 0
         '设置ID
         Dim r As Short = 0
         With FrmMain.ModAddrToolStripComboBox
@@ -228,8 +224,6 @@ Module Common
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function SaveFile(ByVal FileName As String) As Boolean
-        Dim r As Integer = 0
-        Dim ISOK As Boolean = False
         ' Names shorter than 5 characters or not ending in .hgm (any case) return False without
         ' writing.
         If Len(FileName) < 5 Then Exit Function
@@ -283,9 +277,8 @@ Module Common
             writer.WriteEndElement()
             writer.WriteEndElement()
             writer.Flush()
-            ISOK = True
         End Using
-        Return ISOK
+        Return True
     End Function
 
     ''' <summary>
@@ -308,9 +301,7 @@ Module Common
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function LoadConfigsName(ByVal FileName As String) As String
-        Dim r As Integer
         LoadConfigsName = Nothing
-        r = 0
         Dim xmlDoc As XmlDocument = New XmlDocument
         Try
             xmlDoc.Load(FileName)
@@ -339,13 +330,9 @@ Module Common
             Dim xn As XmlNode
             xn = xmlDoc.SelectSingleNode("//ConName")
             Dim conName As String = Trim(xn.InnerText)
-            Dim HAT9420LTFlag As Boolean = False
-            If conName = "HAT9420LT" Then
-                HAT9420LTFlag = True
-            End If
             ' A file is accepted if its ConName matches the current controller or is HAT9420LT,
             ' and ContrConfigName then takes the file's name.
-            If HAT9420LTFlag = False AndAlso conName <> ContrConfigName Then
+            If conName <> "HAT9420LT" AndAlso conName <> ContrConfigName Then
                 MsgBox(Info(info_Text.文件类型错误), MsgBoxStyle.Exclamation, Info(info_Text.提示))
                 Return False
             End If
@@ -509,10 +496,9 @@ Module Common
                 End If
             End If
             '创建TCP连接
-            Dim ipaddr As String = FrmMain.IpAddr1.IpAddress
             ' Modbus TCP uses port 502.
-            TCPClient = New ModbusTCP(ipaddr, 502)
-            Dim t As Boolean = TCPClient.Connect()
+            TCPClient = New ModbusTCP(FrmMain.IpAddr1.IpAddress, 502)
+            TCPClient.Connect()
             Com_Err = False
             Return True
         ElseIf ComPort = "USB" Then
@@ -569,11 +555,10 @@ ErrCom:
         debugPrint("#############800" & COM.BaudRate, False)
         Dim BarValue As Integer
         Dim Cmd() As Byte, PackLen As UInt16, SendLen As UInt16, PackLenMax As UInt16
-        Dim r As UInt16, T As UInt16, Rdt As UInt16
-        Dim Adda As Boolean, RDFrame As Boolean, TryNum As Int16
+        Dim T As UInt16, Rdt As UInt16
+        Dim RDFrame As Boolean, TryNum As Int16
         Dim ValIndex As Byte
         Dim TotalDL As UInt16
-        Dim ts As Int64
         debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & " " & _
                    "ReadWriteData" & "功能码" & FunNum & "起始地址" & vbTab & StartAddr & "长度" & DataLeng, False)
         Rdt = 0
@@ -739,8 +724,6 @@ ErrCom:
                 If ByteNum = 0 Then Return RDFrame ' 不需返回值时直接返回
                 If Not TCP_IP Then ReDim Cmd(ByteNum - 1)
 
-                Dim timeOld As DateTime = Now
-                ts = timeOld.Ticks
 
                 Tmr_Rxd_Flag = False
                 ' Serial and USB replies must arrive within 2110 ms. The serial wait only ends
@@ -1163,10 +1146,9 @@ ExitTransfer:
 
         debugPrint("#######开机界面操作", False)
         Dim BarValue As UInt16
-        Dim Cmd() As Byte, PackLen As UInt16, SendLen As UInt16, PackLenMax As UInt16
-        Dim Je As UInt16, r As UInt16, T As UInt16, Rdt As UInt16
-        Dim Adda As Boolean, RDFrame As Boolean, TryNum As Byte
-        Dim ValIndex As Byte
+        Dim Cmd() As Byte, PackLen As UInt16, PackLenMax As UInt16
+        Dim Je As UInt16, T As UInt16, Rdt As UInt16
+        Dim RDFrame As Boolean, TryNum As Byte
         Dim ts As Int64
         Dim BarValue2 As Integer, TotalDL As Integer
         debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & _
@@ -1177,7 +1159,6 @@ ExitTransfer:
         Rdt = 0
         Je = 0
         TryNum = 3
-        ValIndex = 3
 
         TotalDL = ByteLen
         On Error GoTo ExitTransfer

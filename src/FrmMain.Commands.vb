@@ -458,15 +458,13 @@ ShowPage:
 
     Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
         Dim sfd As New SaveFileDialog()
-        Dim fileName As String
         sfd.FileName = ""
         sfd.Filter = "Config Files (*.hgm)|*.hgm"
         Try
             If sfd.ShowDialog(Me) = DialogResult.OK Then
-                fileName = sfd.FileName
                 ' The path is shown before saving and cleared again if saving fails or throws.
                 ' Cancelling the dialog leaves it as it was.
-                ToolStripTextBox4.Text = fileName
+                ToolStripTextBox4.Text = sfd.FileName
                 ToolStripLabel4.Visible = True
                 ToolStripTextBox4.Visible = True
                 Select Case InitValue(0)
@@ -512,10 +510,8 @@ ShowPage:
     End Sub
 
     Private Sub IndexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IndexToolStripMenuItem.Click
-        Dim path As String = ""
         ' Always opens the Help_CN file, whatever Language is set to.
-        path = Application.StartupPath + "\Help_CN.chm"
-        Help.ShowHelp(Me, path)
+        Help.ShowHelp(Me, Application.StartupPath + "\Help_CN.chm")
     End Sub
 
     Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 打印PToolStripMenuItem.Click

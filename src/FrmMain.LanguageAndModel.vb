@@ -493,11 +493,10 @@ Partial Public Class FrmMain
 
     Private Sub SetContrClass(ByRef contr As NorleNix.Common, Optional ByVal ifSetContrName As Boolean = True)
         '根据下拉菜单的选择，新建相应类型的contr
-        Dim con As String = ContrMonitorName
 
         ' Only the three HAT660 model names create a controller. Because contr is ByRef, any other
         ' name leaves the caller's object unchanged.
-        Select Case (con)
+        Select Case (ContrMonitorName)
             Case "HAT660S"
                 contr = New HAT660.HAT660(ContrMonitorName, ifSetContrName)
             Case "HAT660B"

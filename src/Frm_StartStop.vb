@@ -459,11 +459,7 @@ Public Class Frm_StartStop
     ''' Same layout rules as ComboBox2, for the no-run section: ComboBox8, CboChkList2 and Panel7.
     ''' </summary>
     Private Sub ComboBox9_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox9.SelectedIndexChanged
-        Dim index As Integer
-
-        index = Me.ComboBox9.SelectedIndex
-
-        Select Case index
+        Select Case Me.ComboBox9.SelectedIndex
             Case 0
                 Me.Label8.Enabled = True
                 Me.ComboBox8.Visible = True

@@ -223,7 +223,6 @@ Module Mod_RWWord
     End Sub
     Public Function GetZiku(ByVal StrUcode As UShort) As String
         '根据汉字的unicode码(16位二进制码)，获取汉字的字库码(32位二进制码)
-        Dim Utmp() As Byte
         Dim HZK() As Byte
         Dim i As Integer
         Dim ByteLocate As UInteger
@@ -233,7 +232,6 @@ Module Mod_RWWord
         GetZiku = ""
 
         Dim sbTmp As New Text.StringBuilder
-        Dim StrHex(47) As String, tmp(47) As String
         Dim bA(23) As Byte
         i = 0
 
@@ -250,8 +248,6 @@ Module Mod_RWWord
 
             End If
 
-            Dim bH As Byte = (StrUcode And &HFF00) / 256 And &HFF
-            Dim bL As Byte = StrUcode And &HFF
             ' Any other code below U+3000, a code beyond the file, a missing file or any exception
             ' yields 48 zeros, a blank glyph of the same length.
             If StrUcode < &H3000 Then
@@ -280,12 +276,10 @@ Module Mod_RWWord
                     Exit Function
                 End If
 
-                ReDim Utmp(23)
                 i = 0
                 Do While i <= 23
 
 
-                    Utmp(i) = HZK(ByteLocate + i)
                     bA(i) = HZK(ByteLocate + i)
                     i = i + 1
 
@@ -643,10 +637,8 @@ Module Mod_RWWord
         Dim bAddr As UShort
         Dim bTmp As UShort
         Dim ReadSuccess As Boolean
-        Dim RepeatNum, RepeatNumBack As Byte
-        Dim iRepeats As UInt16
+        Dim RepeatNum As Byte
         Dim Num As UShort
-        Dim ByteLen_A As ULong
         Dim RepeatCount As Long
 
         debugPrint("#######字库操作", False)
@@ -655,10 +647,7 @@ Module Mod_RWWord
 
         ByteLenMax = 0
         RepeatNum = 3
-        RepeatNumBack = 3
-        iRepeats = 0
         Num = 0
-        ByteLen_A = ByteLen
         On Error GoTo ExitZiKu
 
         Com_Hold = True
