@@ -49,7 +49,7 @@ Module Common
             .EndUpdate()
         End With
 
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "SysInit()开始初始化参数", False)
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "SysInit()开始初始化参数", False)
 
         Try
             '显示参数配置
@@ -68,10 +68,10 @@ Module Common
             ip4 = My.Settings.ip4
             debugFlag = My.Settings.Log
             debugLogFile = My.Settings.Log
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "My.Settings.BaudRate" & My.Settings.BaudRate, False)
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "SysInit()初始化参数完毕", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "My.Settings.BaudRate" & My.Settings.BaudRate, False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "SysInit()初始化参数完毕", False)
         Catch ex As Exception
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "SysInit()初始化参数失败", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "SysInit()初始化参数失败", False)
             ContrConfigName = "HAT880"
             ModAddr = 1
             ComPort = "COM1"
@@ -86,12 +86,12 @@ Module Common
         End Try
         ' Only 2400, 4800, 9600 and 19200 baud are allowed; anything else falls back to 9600.
         If _BaudRate <> 2400 And _BaudRate <> 4800 And _BaudRate <> 9600 And _BaudRate <> 19200 Then
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "初始化_BaudRate遇到非法值 " & _BaudRate, False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "初始化_BaudRate遇到非法值 " & _BaudRate, False)
             _BaudRate = 9600
         End If
 
 
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & vbCrLf & _
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & vbCrLf & _
                    "ContrConfigName" & vbTab & ContrConfigName & vbCrLf & _
                    "ModAddr" & vbTab & ModAddr & vbCrLf & _
                    "Language" & vbTab & Language & vbCrLf & _
@@ -433,7 +433,7 @@ Module Common
     ''' Only the low 4 bits of d1 count, so bit positions wrap at 16.
     ''' </summary>
     Public Function BitDataN(ByVal D As UInt16, ByVal d1 As UInt16) As Boolean
-        BitDataN = IIf((((D >> (d1 And &HF)) And &H1) = 1), True, False)
+        BitDataN = (((D >> (d1 And &HF)) And &H1) = 1)
     End Function
 
     ''' <summary>
@@ -559,7 +559,7 @@ ErrCom:
         Dim RDFrame As Boolean, TryNum As Int16
         Dim ValIndex As Byte
         Dim TotalDL As UInt16
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & " " & _
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & " " & _
                    "ReadWriteData" & "功能码" & FunNum & "起始地址" & vbTab & StartAddr & "长度" & DataLeng, False)
         Rdt = 0
         SendLen = 0
@@ -616,7 +616,7 @@ ErrCom:
             End If
             Do
                 If TryNum < 3 Then
-                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "@@@@@@@@@@@@@@@@@@@@@@@@@@@ReadWriteData的ReTryNum值是" & TryNum, False)
+                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "@@@@@@@@@@@@@@@@@@@@@@@@@@@ReadWriteData的ReTryNum值是" & TryNum, False)
                 End If
                 RDFrame = False
                 If Com_Err Then GoTo ExitTransfer
@@ -671,11 +671,11 @@ ErrCom:
                 Calc_CRC(Cmd(0)) : Calc_CRC(Cmd(1)) : Calc_CRC(Cmd(2)) : Calc_CRC(Cmd(3)) : Calc_CRC(Cmd(4)) : Calc_CRC(Cmd(5))
                 Cmd(6) = CRCL : Cmd(7) = CRCH
                 If TCP_IP = False Then
-                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteData" & IIf(USB_Com, "USB", "COM") & "发送数据" & vbTab & ByteArray2HexString(Cmd), False)
+                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteData" & IIf(USB_Com, "USB", "COM") & "发送数据" & vbTab & ByteArray2HexString(Cmd), False)
                 End If
                 If USB_Com Then
                     If WriteReport(Cmd) = 0 Then
-                        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteDataUSB发送数据失败", False)
+                        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteDataUSB发送数据失败", False)
                         GoTo ExitTransfer
                     End If
                 ElseIf TCP_IP = False Then
@@ -691,7 +691,7 @@ ErrCom:
                     If TCPClient Is Nothing Then
                         GoTo ExitTransfer
                     End If
-                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteData" & vbTab & "TCP_IP发送数据" & vbTab & "起始地址：" & StartAddr + Rdt & "功能码：" & FunNum & "数据长度：" & PackLen, False)
+                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteData" & vbTab & "TCP_IP发送数据" & vbTab & "起始地址：" & StartAddr + Rdt & "功能码：" & FunNum & "数据长度：" & PackLen, False)
                     ' TCP waits up to 5 s for ReadSuccess. A timeout uses up one try and resends
                     ' the same chunk.
                     TCPClient.WriteAsyncData(StartAddr + Rdt, PackLen, FunNum, Nothing)
@@ -746,7 +746,7 @@ ErrCom:
                         COM.Read(Cmd, 0, ByteNum)
                     Else
                         TryNum = TryNum - 1
-                        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "数据失败Com口没有回数据", False)
+                        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "数据失败Com口没有回数据", False)
                         If TryNum <= 0 Then
                             GoTo ExitTransfer
                         Else
@@ -754,9 +754,9 @@ ErrCom:
                         End If
                     End If
                 End If
-                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteData收到数据" & vbTab & ByteArray2HexString(Cmd), False)
+                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteData收到数据" & vbTab & ByteArray2HexString(Cmd), False)
                 If TryNum < 3 Then
-                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteData的ReTryNum值是" & TryNum, False)
+                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteData的ReTryNum值是" & TryNum, False)
                 End If
                 If USB_Com = True Or TCP_IP = False Then
                     CRCH = &HFF : CRCL = &HFF
@@ -794,9 +794,9 @@ ErrCom:
                 End If
 
                 If RDFrame Then
-                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "校验成功", False)
+                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "校验成功", False)
                 Else
-                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "校验失败#######################################################################################################################", False)
+                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "校验失败#######################################################################################################################", False)
                 End If
                 If RDFrame Then Exit Do
                 TryNum = TryNum - 1
@@ -915,7 +915,7 @@ ExitTransfer:
     ''' <remarks></remarks>
     Public Function BitState(ByVal Data As UInt16, ByVal D As UInt16) As Boolean
         ' The bit position wraps at 16, so D = 17 tests bit 1.
-        Return IIf((((Data >> (D Mod 16)) And &H1) = 1), True, False)
+        Return (((Data >> (D Mod 16)) And &H1) = 1)
     End Function
     ''' <summary>
     ''' 设置LED状态
@@ -1030,7 +1030,7 @@ ExitTransfer:
         Try
             For Each itmtmp As String In Com.Items
                 If itmtmp IsNot Nothing Then
-                    tmpWidth = CShort(dropGraph.MeasureString(itmtmp.ToString.Trim, dropFont).Width + scrollHit)
+                    tmpWidth = CShort(dropGraph.MeasureString(itmtmp.Trim, dropFont).Width + scrollHit)
                     If dropWidth < tmpWidth Then dropWidth = tmpWidth
                 End If
             Next
@@ -1151,7 +1151,7 @@ ExitTransfer:
         Dim RDFrame As Boolean, TryNum As Byte
         Dim ts As Int64
         Dim BarValue2 As Integer, TotalDL As Integer
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & _
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & _
                    "ReadWritePic" & "功能码" & FunNum & "起始地址" & vbTab & StartAddr & "长度" & ByteLen & "内容" & ByteStr, False)
 
         ReDim Cmd(0)
@@ -1232,7 +1232,7 @@ ExitTransfer:
                     debugPrint("ByteLen数值" & ByteLen, False)
                     debugPrint("TotalDL数值" & TotalDL, False)
                 End If
-                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWritePic" & "发送数据" & vbTab & ByteArray2HexString(Cmd), False)
+                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWritePic" & "发送数据" & vbTab & ByteArray2HexString(Cmd), False)
 
                 If USB_Com Then
                     If WriteReport(Cmd) = 0 Then
@@ -1252,7 +1252,7 @@ ExitTransfer:
                     ' Over TCP, each send waits 100 ms first, and a function 10 write does not
                     ' wait for a reply.
                     Thread.Sleep(100)
-                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWritePic" & vbTab & "TCP_IP发送数据" & vbTab & "起始地址：" & StartAddr + Rdt & "功能码：" & FunNum & "数据长度：" & PackLen, False)
+                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWritePic" & vbTab & "TCP_IP发送数据" & vbTab & "起始地址：" & StartAddr + Rdt & "功能码：" & FunNum & "数据长度：" & PackLen, False)
                     TCPClient.WriteAsyncData(StartAddr + Rdt, PackLen, FunNum, Cmd)
                     If FunNum <> 10 Then
                         Tmr_Rxd_Flag = False
@@ -1301,7 +1301,7 @@ ExitTransfer:
                             If (Cmd(1) = 0) And (Cmd(2) = 0) And (Cmd(3) = 0) And (Cmd(4) = 0) And (Cmd(5) = 0) And (Cmd(6) = 0) Then
                                 Thread.Sleep(200)
 
-                                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWritePic 收到全0数据, 则等待200ms再接收一次", False)
+                                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWritePic 收到全0数据, 则等待200ms再接收一次", False)
                                 ReadReport(Cmd)
                             End If
                             Exit Do
@@ -1340,7 +1340,7 @@ ExitTransfer:
                         End If
                     End If
                 End If
-                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWritePic收到数据" & vbTab & ByteArray2HexString(Cmd), False)
+                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWritePic收到数据" & vbTab & ByteArray2HexString(Cmd), False)
 
                 ' Replies to function 10 and all TCP replies are accepted without a CRC check.
                 If (FunNum = 10) Or TCP_IP Then

@@ -186,7 +186,7 @@ Public Class Frm_StartStop
 
             ' Only exactly 1 checks the box. Any other stored value reads as unchecked and is
             ' written back as 0.
-            Me.CheckBox1.Checked = CBool(IIf(IndataConfig(93) = 1, True, False))
+            Me.CheckBox1.Checked = IndataConfig(93) = 1
             Me.ComboBox1.SelectedIndex = IndataConfig(94)
             Me.ComboBox2.SelectedIndex = IndataConfig(95)
             ' Day is stored 1-based and shown 0-based: stored 1 selects the first item. Stored 0
@@ -202,7 +202,7 @@ Public Class Frm_StartStop
             ' CValueChange, which refreshes CView.
             Me.EditConfig_1.CValue = IndataConfig(100)
 
-            Me.CheckBox2.Checked = CBool(IIf(IndataConfig(109) = 1, True, False))
+            Me.CheckBox2.Checked = IndataConfig(109) = 1
             Me.ComboBox9.SelectedIndex = IndataConfig(110)
             Me.ComboBox8.SelectedIndex = IndataConfig(111) - 1
             Me.CboChkList2.Value = IndataConfig(112)
@@ -265,7 +265,7 @@ Public Class Frm_StartStop
 
             ' These values are written even when CheckBox1 is off and Panel3 is disabled, so
             ' settings in a disabled section are kept.
-            IndataConfig(93) = CType(IIf(Me.CheckBox1.Checked, 1, 0), UShort)
+            IndataConfig(93) = IIf(Me.CheckBox1.Checked, 1, 0)
             ' Only the selected index is stored, never the item text, so the stored value does not
             ' change with the language. The English lists hold integers and the Chinese lists hold
             ' strings.
@@ -281,7 +281,7 @@ Public Class Frm_StartStop
             IndataConfig(99) = Me.ComboBox5.SelectedIndex
             IndataConfig(100) = Me.EditConfig_1.CValue
 
-            IndataConfig(109) = CType(IIf(Me.CheckBox2.Checked, 1, 0), UShort)
+            IndataConfig(109) = IIf(Me.CheckBox2.Checked, 1, 0)
             IndataConfig(110) = Me.ComboBox9.SelectedIndex
             IndataConfig(111) = Me.ComboBox8.SelectedIndex + 1
             IndataConfig(112) = Me.CboChkList2.Value

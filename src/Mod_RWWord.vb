@@ -81,13 +81,13 @@ Module Mod_RWWord
             '写入汉字  不比固定的字库多
             For WriteAddr = 1 To Len(ZK.StrWord)
                 ZK.ByteNum += GetZiku(AscW(Mid(ZK.StrWord, WriteAddr, 1)))
-                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff ").ToString & "发现字 " & Mid(ZK.StrWord, WriteAddr, 1), False)
+                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff ") & "发现字 " & Mid(ZK.StrWord, WriteAddr, 1), False)
 
             Next WriteAddr
 
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "写汉字", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "写汉字", False)
             '解锁
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "解锁", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "解锁", False)
 
             ' Every flash update runs unlock (function 9, length 0), erase (9, 1), write (10) and
             ' lock (9, 2), with 100 ms pauses between them. Any failure clears WorkNum and returns
@@ -99,7 +99,7 @@ Module Mod_RWWord
             System.Threading.Thread.Sleep(100)
 
             '擦除
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "擦除", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "擦除", False)
             If ReadWriteZiKu(0, 9, ZK.ChinesePoint_Addr, 1, "0") = False Then
                 WorkNum = 0
                 Exit Sub
@@ -117,7 +117,7 @@ Module Mod_RWWord
 
             System.Threading.Thread.Sleep(100)
 
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "加锁", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "加锁", False)
             '加锁命令
             If ReadWriteZiKu(0, 9, ZK.ChinesePoint_Addr, 2, "0") = False Then
                 WorkNum = 0
@@ -132,13 +132,13 @@ Module Mod_RWWord
             For WriteAddr = 1 To Len(ZK.StrWord)
                 If WriteAddr > ZK.StrDefaultNum Then
                     ZK.ByteNum += GetZiku(AscW(Mid(ZK.StrWord, WriteAddr, 1)))
-                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff ").ToString & "发现新字 " & Mid(ZK.StrWord, WriteAddr, 1), False)
+                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff ") & "发现新字 " & Mid(ZK.StrWord, WriteAddr, 1), False)
                 End If
             Next WriteAddr
 
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "写汉字", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "写汉字", False)
             '解锁
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "解锁", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "解锁", False)
 
             If ReadWriteZiKu(0, 9, ZK.ChinesePoint_Addr, 0, "0") = False Then
                 WorkNum = 0
@@ -147,7 +147,7 @@ Module Mod_RWWord
             System.Threading.Thread.Sleep(100)
 
             '擦除
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "擦除", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "擦除", False)
             If ReadWriteZiKu(0, 9, ZK.ChinesePoint_Addr, 1, "0") = False Then
                 WorkNum = 0
                 Exit Sub
@@ -167,7 +167,7 @@ Module Mod_RWWord
             System.Threading.Thread.Sleep(100)
 
 
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "加锁", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "加锁", False)
             '加锁命令
             If ReadWriteZiKu(0, 9, ZK.ChinesePoint_Addr, 2, "0") = False Then
                 WorkNum = 0
@@ -175,7 +175,7 @@ Module Mod_RWWord
             End If
 
         ElseIf ZK.WriteOther = True Then
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "解锁", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "解锁", False)
             '解锁
             If ReadWriteZiKu(0, 9, ZK.ChinesePoint_Addr, 0, "0") = False Then
                 WorkNum = 0
@@ -184,7 +184,7 @@ Module Mod_RWWord
             System.Threading.Thread.Sleep(100)
 
 
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "擦除", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "擦除", False)
             '擦除
             If ReadWriteZiKu(0, 9, ZK.ChinesePoint_Addr, 1, "0") = False Then
                 WorkNum = 0
@@ -202,7 +202,7 @@ Module Mod_RWWord
             System.Threading.Thread.Sleep(100)
 
             '写入其他字符
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "写字符", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "写字符", False)
             ' The same ByteNum bytes are written again at OtherChar_Addr before the lock.
             If ReadWriteZiKu(0, 10, ZK.OtherChar_Addr, Len(ZK.ByteNum) / 2, ZK.ByteNum) = False Then
                 WorkNum = 0
@@ -210,7 +210,7 @@ Module Mod_RWWord
             End If
             System.Threading.Thread.Sleep(100)
 
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashZK" & "加锁", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashZK" & "加锁", False)
             '加锁命令
             If ReadWriteZiKu(0, 9, ZK.ChinesePoint_Addr, 2, "0") = False Then
                 WorkNum = 0
@@ -317,7 +317,7 @@ Module Mod_RWWord
 
         '把Ucode码转换成 写入WriteAddr的大小 并写入
         '写自定义汉字个数
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteUcode" & "写入汉字的个数", False)
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteUcode" & "写入汉字的个数", False)
         ' Writes the custom-character count, the StrWord length minus ZK_Num_FixedHZ, to register
         ' 20001 with function code 6.
         ReadWriteData(0, 6, ZK.ChineseUcodeRead_Addr + 1, Len(ZK.StrWord) - ZK.ZK_Num_FixedHZ, 0, -1, 100)
@@ -326,7 +326,7 @@ Module Mod_RWWord
         ' empty and nothing is written.
         Dim bWriteWord(Len(ZK.StrWord) - 1 - ZK.StrDefaultNum) As UInt16
 
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteUcode" & "写Ucode码", False)
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteUcode" & "写Ucode码", False)
         '清空字符串
         ZK.StrWordUcode = ""
         Tmp = ""
@@ -346,14 +346,14 @@ Module Mod_RWWord
         '写UNIcode
         If Len(ZK.StrWordUcode) > 0 Then
 
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteUcode" & "写数据", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteUcode" & "写数据", False)
             For WriteAddr = 0 To bWriteWord.Length - 1
                 ' Each code goes to its own register, counting from ChineseUcodeWrite_Addr +
                 ' ZK_Num_CustomHZ; with 3 custom characters the first new one lands at 20007. A
                 ' failed register clears WorkNum, but the remaining registers are still written.
                 If ReadWriteData(ModAddr, 6, (ZK.ChineseUcodeWrite_Addr + ZK.ZK_Num_CustomHZ + WriteAddr), bWriteWord(WriteAddr), 0, -1, 100) = False Then
                     MsgBox(Common.Info(info_Text.写入数据失败))
-                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff@@@@@@@@@@@@@@@@@@@@@@@@").ToString & "WriteUcode" & "写入数据失败", False)
+                    debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff@@@@@@@@@@@@@@@@@@@@@@@@") & "WriteUcode" & "写入数据失败", False)
                     WorkNum = 0
                 End If
             Next WriteAddr
@@ -368,7 +368,7 @@ Module Mod_RWWord
     End Sub
     Public Sub WriteFlashString()
         '解锁
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashString" & "解锁", False)
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashString" & "解锁", False)
         If ReadWriteZiKu(0, 9, ZK.StringPosition_Addr, 0, "0") = False Then
             WorkNum = 0
             Exit Sub
@@ -377,7 +377,7 @@ Module Mod_RWWord
 
 
         '擦除
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashString" & "擦除", False)
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashString" & "擦除", False)
         If ReadWriteZiKu(0, 9, ZK.StringPosition_Addr, 1, "0") = False Then
             WorkNum = 0
             Exit Sub
@@ -386,19 +386,19 @@ Module Mod_RWWord
 
 
         '写入字库字符串信息
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashString" & "写入数据", False)
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashString" & "写入数据", False)
 
         ' MenuString is hex text, so half its length is the byte count.
         If ReadWriteZiKu(0, 10, ZK.StringPosition_Addr, Len(ZK.MenuString) / 2, ZK.MenuString) = False Then
             MsgBox(Common.Info(info_Text.写入数据失败))
-            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff@@@@@@@@@@@@@@@@@@@@@@@@").ToString & "WriteFlashString" & "写入数据失败", False)
+            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff@@@@@@@@@@@@@@@@@@@@@@@@") & "WriteFlashString" & "写入数据失败", False)
             WorkNum = 0
             Exit Sub
         End If
         System.Threading.Thread.Sleep(100)
 
         '加锁命令
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "WriteFlashString" & "加锁", False)
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "WriteFlashString" & "加锁", False)
         If ReadWriteZiKu(0, 9, ZK.StringPosition_Addr, 2, "0") = False Then
             WorkNum = 0
             Exit Sub
@@ -642,7 +642,7 @@ Module Mod_RWWord
         Dim RepeatCount As Long
 
         debugPrint("#######字库操作", False)
-        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteZiKu" & "功能码" & FunNum & "起始地址" & vbTab & StartAddr & "长度" & ByteLen & "内容" & ByteStr, False)
+        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteZiKu" & "功能码" & FunNum & "起始地址" & vbTab & StartAddr & "长度" & ByteLen & "内容" & ByteStr, False)
         ReDim sendBytes(0)
 
         ByteLenMax = 0
@@ -731,10 +731,10 @@ Module Mod_RWWord
                     sendBytes(7 + bTmp) = CRCL
                     sendBytes(8 + bTmp) = CRCH
                 End If
-                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteZiKu" & IIf(USB_Com, "USB", "COM") & "发送数据" & vbTab & ByteArray2HexString(sendBytes), False)
+                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteZiKu" & IIf(USB_Com, "USB", "COM") & "发送数据" & vbTab & ByteArray2HexString(sendBytes), False)
                 If USB_Com Then
                     If USB_HID.WriteReport(sendBytes) = 0 Then
-                        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteZiKu" & "USB发送数据失败", False)
+                        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteZiKu" & "USB发送数据失败", False)
                         GoTo ExitZiKu
                     End If
 
@@ -753,7 +753,7 @@ Module Mod_RWWord
                         System.Threading.Thread.Sleep(300)
 
 
-                        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteData" & vbTab & "TCP_IP" & "发送数据" & vbTab & "起始地址：" & StartAddr + Num & "功能码：" & FunNum & "数据长度：" & bTmp, False)
+                        debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteData" & vbTab & "TCP_IP" & "发送数据" & vbTab & "起始地址：" & StartAddr + Num & "功能码：" & FunNum & "数据长度：" & bTmp, False)
 
                         TCPClient.WriteAsyncData(StartAddr + Num, bTmp, FunNum, sendBytes)
 
@@ -784,7 +784,7 @@ Module Mod_RWWord
                             End If
                         Else
 
-                            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString, False)
+                            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff"), False)
                         End If
                         Tmr_Rxd.Enabled = False
 
@@ -826,7 +826,7 @@ Module Mod_RWWord
                             COM.Read(sendBytes, 0, sendBytes.Length)
                         Else
                             RepeatNum -= 1
-                            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "数据失败Com口没有回数据", False)
+                            debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "数据失败Com口没有回数据", False)
                             If RepeatNum <= 0 Then
                                 GoTo ExitZiKu
                             Else
@@ -836,7 +836,7 @@ Module Mod_RWWord
 
                     End If
                 End If
-                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff").ToString & "ReadWriteZiKu" & "收到数据" & vbTab & ByteArray2HexString(sendBytes), False)
+                debugPrint(Format(Now, "yyyy-MM-dd HH:mm:ss.fff") & "ReadWriteZiKu" & "收到数据" & vbTab & ByteArray2HexString(sendBytes), False)
                 ' Replies to write frames, and every reply over TCP, count as success without a
                 ' CRC check. Only unlock, erase and lock replies over serial or USB are verified.
                 If FunNum = 10 Or TCP_IP Then
