@@ -230,7 +230,7 @@ Module Common
         If LCase(Mid(FileName, Len(FileName) - 3, 4)) <> ".hgm" Then Exit Function
         ReadValueFlag = False
         ' UI values are copied into IndataConfig before it is written.
-        UI_Set_fr_From() '设置参数值,模板到数组
+        UI_Set_fr_Form() '设置参数值,模板到数组
         Dim settings As XmlWriterSettings = New XmlWriterSettings()
         settings.Indent = True
         Using writer As XmlWriter = XmlWriter.Create(FileName, settings)
@@ -1436,8 +1436,8 @@ ExitTransfer:
         Return True
     End Function
 
-    Public Function ReadMoudleInfo() As Boolean
-        ReadMoudleInfo = False
+    Public Function ReadModuleInfo() As Boolean
+        ReadModuleInfo = False
         ' Reads 19 registers from 9900. InData then holds exactly 19 values, so ModuleData must
         ' have at least 19 entries.
         If ReadWriteData(ModAddr, 3, 9900, 19, , , 100) = False Then
@@ -1445,7 +1445,7 @@ ExitTransfer:
         Else
             TestConnect = False
 
-            ReadMoudleInfo = True
+            ReadModuleInfo = True
             InData.CopyTo(ModuleData, 0)
             ContrMonitorName = getContrType(ModuleData(16))
             ' Versions are stored in tenths, so 12 shows as V1.2. Date parts are shown as two

@@ -92,7 +92,7 @@ Module Define
     End Class
 
     Public Delegate Sub De_MsgboxShow(ByVal str As String)
-    Public Delegate Sub De_Set_fr_From()
+    Public Delegate Sub De_Set_fr_Form()
     Public Delegate Sub De_ProgressBarShow(ByVal value As Integer)
     Public Delegate Sub De_ChangeTreeview()
 

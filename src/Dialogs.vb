@@ -152,7 +152,7 @@ Public Module PrintConfig
     Private Lines As New List(Of String)
     Private LineNo As Integer
 
-    Public Sub d()
+    Public Sub ShowPreview()
         Lines.Clear()
         Lines.Add(ContrConfigName & "    " & Format(Now, "yyyy-MM-dd HH:mm"))
         For s As Integer = 0 To 8

@@ -246,7 +246,7 @@ ShowPage:
     End Sub
 
     '状态栏定时器，500ms
-    Sub TmrWork_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TmrAlarm.Tick
+    Sub TmrAlarm_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TmrAlarm.Tick
         ' The timer is stopped for the whole tick and started again at the end. The message box
         ' below runs a modal loop that still delivers timer ticks, so without the stop the connect
         ' prompt could be raised again on top of itself.
@@ -415,10 +415,10 @@ ShowPage:
                     inPw.TopMost = True
                     inPw.ShowDialog(Frm_MDI)
                 End If
-                ' ReadValueFlag is cleared and UI_Set_fr_From runs before WConfig is raised, so
+                ' ReadValueFlag is cleared and UI_Set_fr_Form runs before WConfig is raised, so
                 ' the write request comes last.
                 ReadValueFlag = False
-                UI_Set_fr_From()
+                UI_Set_fr_Form()
                 ComCmd.WConfig = True
                 If WorkNum <> 3 Then WorkNum = 3
             End If
@@ -426,7 +426,7 @@ ShowPage:
         Else
             If MsgBox(Info(info_Text.确认将配置写入模块_非专业人员请勿操作), MsgBoxStyle.Critical + MsgBoxStyle.OkCancel + MsgBoxStyle.Question, Info(info_Text.警告)) = MsgBoxResult.Ok Then
                 ReadValueFlag = False
-                UI_Set_fr_From()
+                UI_Set_fr_Form()
                 ComCmd.WConfig = True
                 If WorkNum <> 3 Then WorkNum = 3
             End If
@@ -515,7 +515,7 @@ ShowPage:
     End Sub
 
     Private Sub PrintToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 打印PToolStripMenuItem.Click
-        PrintConfig.d()
+        PrintConfig.ShowPreview()
     End Sub
 
     Private Sub 英文EnglishToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 英文EnglishToolStripMenuItem.Click

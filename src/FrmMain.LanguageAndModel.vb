@@ -331,9 +331,9 @@ Partial Public Class FrmMain
     Private Sub _Set_fr_Form()
         '更新Form框体内容
         If (Me.InvokeRequired) Then
-            Me.Invoke(New De_Set_fr_From(AddressOf UI_Set_fr_From))
+            Me.Invoke(New De_Set_fr_Form(AddressOf UI_Set_fr_Form))
         Else
-            UI_Set_fr_From()
+            UI_Set_fr_Form()
         End If
     End Sub
 
@@ -441,7 +441,7 @@ Partial Public Class FrmMain
 
             ' The model is read when the countdown has run out, or at once after an error (-1).
             debugPrint("主程序读取型号", False)
-            If (times <= 0) AndAlso (Not (ReadMoudleInfo())) Then
+            If (times <= 0) AndAlso (Not (ReadModuleInfo())) Then
                 ' A failed model read restarts the work sequence from step 0 in test-connect mode
                 ' before the rate is changed.
                 WorkNum = 0

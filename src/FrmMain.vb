@@ -196,7 +196,7 @@ Partial Public Class FrmMain
         ComboBox1.Tag = False
         '页面重新读取新的配置
         ReadValueFlag = True
-        UI_Set_fr_From()
+        UI_Set_fr_Form()
     End Sub
 
     '在Mono上自动大小的最大化子窗体不会绘制，子窗体激活后取消自动大小

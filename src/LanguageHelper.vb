@@ -26,7 +26,7 @@ Public Class LanguageHelper
             res.ApplyResources(frm, "$this")
 
             '循环，国际化所有窗体控件 
-            ApplyResouce(frm, res)
+            ApplyResource(frm, res)
 
             Return True
         Catch ex As Exception
@@ -35,43 +35,43 @@ Public Class LanguageHelper
     End Function
 
     '循环，对窗体所有控件应用Resource
-    Private Shared Sub ApplyResouce(ByVal control As Control, ByVal res As ComponentResourceManager)
+    Private Shared Sub ApplyResource(ByVal control As Control, ByVal res As ComponentResourceManager)
         Dim c As Control
         For Each c In control.Controls
 
             ' Lookup is by control Name, so unnamed controls get nothing.
             res.ApplyResources(c, c.Name)
             '递归，对每个控件应用Resource
-            ApplyResouce(c, res)
+            ApplyResource(c, res)
 
             '对控件正常应用Resource后，绝大多数国际化工作已经完成，但有两种控件例外
             '一是ToolStrip控件（包括MenuStrip、StatusStrip等），二是ToolStrip的子项ToolStripItem控件
 
             If c.GetType Is GetType(ToolStrip) Or c.GetType.IsSubclassOf(GetType(ToolStrip)) Then
                 ' The cast selects the ToolStrip overload.
-                ApplyResouce(CType(c, ToolStrip), res)
+                ApplyResource(CType(c, ToolStrip), res)
             End If
         Next
     End Sub
 
-    Private Shared Sub ApplyResouce(ByVal toolstrip As ToolStrip, ByVal resources As ComponentResourceManager)
+    Private Shared Sub ApplyResource(ByVal toolstrip As ToolStrip, ByVal resources As ComponentResourceManager)
         Dim tsi As ToolStripItem
 
         If toolstrip.Items.Count > 0 Then
             For Each tsi In toolstrip.Items
-                ApplyResouce(tsi, resources)
+                ApplyResource(tsi, resources)
             Next
         End If
     End Sub
 
-    Private Shared Sub ApplyResouce(ByVal item As ToolStripItem, ByVal resources As ComponentResourceManager)
+    Private Shared Sub ApplyResource(ByVal item As ToolStripItem, ByVal resources As ComponentResourceManager)
         resources.ApplyResources(item, item.Name)
         ' Recursion reaches submenus at any depth.
         If item.GetType.IsSubclassOf(GetType(ToolStripDropDownItem)) Then
             Dim dropdownItem As ToolStripDropDownItem = CType(item, ToolStripDropDownItem)
             If dropdownItem.DropDownItems.Count > 0 Then
                 For Each tsi As ToolStripItem In dropdownItem.DropDownItems
-                    ApplyResouce(tsi, resources)
+                    ApplyResource(tsi, resources)
                 Next
             End If
         End If

@@ -6,7 +6,7 @@ Module Main_Work
     '主窗口在加载时交给这里的界面回调
     Public ProgressBarShow As De_ProgressBarShow
     Public MsgboxShow As De_MsgboxShow
-    Public Set_fr_Form As De_Set_fr_From
+    Public Set_fr_Form As De_Set_fr_Form
 
     Private Const ConfigAddr As UShort = 3197
     Private Const WorkMonitor As Integer = 1
@@ -212,7 +212,7 @@ Module Main_Work
     End Sub
 
     ''' <summary>Shows the current page again, so it reads (ReadValueFlag) or writes its controls.</summary>
-    Public Sub UI_Set_fr_From()
+    Public Sub UI_Set_fr_Form()
         If fr IsNot Nothing AndAlso Not fr.IsDisposed AndAlso fr.Visible Then
             fr.Visible = False
             fr.Visible = True

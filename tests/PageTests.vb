@@ -8,10 +8,10 @@ Public Class PageTests
                  Edit(g, 2, "x")
                  Assert.Equal(50, CInt(g.Rows(2).Cells(1).Value))
                  Edit(g, 2, "77")
-                 ReadValueFlag = False : UI_Set_fr_From()
+                 ReadValueFlag = False : UI_Set_fr_Form()
                  Assert.Equal(77US, IndataConfig(37))
                  IndataConfig(37) = 88
-                 ReadValueFlag = True : UI_Set_fr_From()
+                 ReadValueFlag = True : UI_Set_fr_Form()
                  Assert.Equal(88, CInt(g.Rows(2).Cells(1).Value))
              End Sub)
     End Sub
@@ -36,7 +36,7 @@ Public Class PageTests
                  Assert.Equal({2, 6}, {p.ComboBox3.SelectedIndex, p.ComboBox8.SelectedIndex})
                  p.CheckBox3.Checked = False : p.CheckBox31.Checked = True
                  p.ComboBox3.SelectedIndex = 9 : p.ComboBox8.SelectedIndex = 0
-                 ReadValueFlag = False : UI_Set_fr_From()
+                 ReadValueFlag = False : UI_Set_fr_Form()
                  Assert.Equal(New UShort() {4, &H801, 10, 1}, {IndataConfig(101), IndataConfig(108), IndataConfig(96), IndataConfig(111)})
                  '只选一个月时重新读入另一个月: 只留下存的那个月 (读入一次; Mono 显示页面时读两次)
                  Dim read As Action = Sub() GetType(Frm_StartStop).GetMethod("ReadValue", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p, Nothing)

@@ -136,7 +136,7 @@ Public Class Device
         ComCmd.ReadAdjust = False : ComCmd.RemoteCmd.Clear()
         ZK.WriteNewChinese = False : isLoadPicture = False : CancelFlag = 1 : Msgs.Clear()
         ContrConfigName = "HAT9420LT"
-        Assert.True(ReadMoudleInfo())
+        Assert.True(ReadModuleInfo())
         WorkNum = 0
         Main_Work.Main_Cycle()
         Main_Work.Main_Cycle()
