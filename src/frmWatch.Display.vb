@@ -530,7 +530,6 @@ Partial Public Class frmWatch
     RemoteOutput(186, Button5, Button6)
     RemoteOutput(188, Button7, Button8)
     RemoteOutput(190, Button9, Button10)
-    RemoteOutput(190, Button9, Button10)
     RemoteOutput(192, Button14, Button13)
 
     Label75.Text = SmartGen.Common.ContrMonitorName
