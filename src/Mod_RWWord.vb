@@ -617,6 +617,9 @@ Module Mod_RWWord
                     s = s + " "
                 End If
                 i = i + 1
+            ElseIf c(i) = 0 Then
+                ' A 0 byte ends the text, so all-zero words give an empty description.
+                Exit For
             Else
                 s = s + Chr(c(i))
             End If

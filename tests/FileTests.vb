@@ -52,6 +52,13 @@ Public Class FileTests
                  Assert.Equal(pic, PicDefine.ListPicDataStr.ToArray())
                  Assert.Equal(CByte(pic(132 + 5)), PicDefine.PicData(1, 5))
                  Assert.True(isLoadPicture)
+                 '读回的描述字为 0: 描述为空, 照样保存并打开
+                 For i As Integer = 229 To 258 : IndataConfig(i) = 0 : Next
+                 ZK.StrWord = "电" : Config_string_Conversion_B()
+                 Assert.True(SaveFile(name))
+                 Assert.True(LoadConfigs(name))
+                 File.Delete(name)
+                 Assert.Equal({"", "", ""}, {Config_string.控制器描述1, Config_string.控制器描述2, Config_string.控制器描述3})
              End Sub)
     End Sub
 
